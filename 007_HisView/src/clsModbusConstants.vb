@@ -55,6 +55,7 @@ Public Enum EnumMessageErrors
     ''' </summary>
     R_ERROR_TIMEOUT = -1
     R_ERROR_STRUCT = -2
+    R_ERROR_DATA_ADDRESS = -3
     R_ERROR_DATA_ACCESS = -4
     R_ERROR_TCP_CONNECTION = -5
     R_ERROR_NO_RESPONSE_DEVICE = -6

@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.IO.Ports
 Imports clsLanguages
 Imports LibErrorLoggerNet2
+Imports LibErrorLoggerNet2.LibErrorLogToDiskNet2
 Imports LibTcpNet
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -388,7 +389,7 @@ Partial Public Class frmMain
 #Region "Delegate Function, Class, Sub"
 
     Dim serialPort As New SerialPort()                              ' Serial Port object
-    Dim lang As New clsLanguages.clsLanguages                       ' Language
+    Public lang As New clsLanguages.clsLanguages                       ' Language
     Dim bySerialRxMsg(300) As Byte                                  ' Serial receive buffer
     Dim strFilesToDownload(100) As String
     Dim GridAnaValues(21) As Struct_ColInGrid                       ' Values in the Grid

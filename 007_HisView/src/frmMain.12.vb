@@ -15,21 +15,6 @@ Partial Public Class frmMain
     'Flag for diagnostic level of detail
 
     'Conversion constants
-    Private Const US_UNAV As Double = &HFFFE 'Unaviable value for16-bit unsigned type
-    ''' <summary>
-    ''' These markers are Double, so each Integer raw value is widened to Double before it is
-    ''' compared.
-    ''' </summary>
-    Private Const SS_UNAV_1 As Double = &H7FFE 'Unaviable value for16-bit signed type
-    ''' <summary>
-    ''' Used only by SS_04_na_temp: every raw value from 0x7E00 to 0x7FFF (32256 to 32767) prints
-    ''' "-".
-    ''' </summary>
-    Private Const SS_UNAV_7E00_1 As Double = &H7E00 'Unaviable value for16-bit signed type
-    ''' <summary>
-    ''' Compared by equality in UL_08_na, so only exactly 0x7FFFFFFF counts as unavailable.
-    ''' </summary>
-    Private Const SL_UNAV As Double = &H7FFFFFFF  'Unaviable value for32-bit signed type
 
     ' * * * * * * * * * * * * * * * * * * * * * * * * * * *
     '           Opening of Board connection

@@ -1,7 +1,6 @@
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents serialPort As System.IO.Ports.SerialPort
     Public WithEvents locUpdateTask As clsCheckForUpdates.CheckForUpdates
 
     ''' <summary>
@@ -110,5 +109,110 @@ Partial Public Class frmMain
 
         btDownload.Enabled = True
     End Sub
+
+#Region "Web updates"
+
+    Private str_WebUpdate_NewVersionFile As String
+
+    ''' <summary>
+    ''' Starts the FTP check of the setup file and of the data files (Lang.ini, Brd files) on the
+    ''' update host; locUpdateTask runs it on its own thread and its events set the update fields.
+    ''' </summary>
+    Public Sub WebUpdate_2022_Exec()
+        Try
+            If locUpdateTask IsNot Nothing AndAlso Not bln_WebUpdate_Finished Then Exit Sub
+            i32_NumUpdatedFiles = 0
+            i32_WebUpdate_Value = 0
+            En_CheckUpdate_Status = clsCheckForUpdates.EnumCheckStatus.not_completed
+            i32_CheckUpdate_Status = CInt(En_CheckUpdate_Status)
+            bln_WebUpdate_Finished = False
+            bln_WebUpdate_DisplayUpdate = True
+
+            Dim subFolders() As clsCheckForUpdates.CheckForUpdatesFolder = {
+                New clsCheckForUpdates.CheckForUpdatesFolder("Setup", ".", clsCheckForUpdates.UpdateFileType.setupFiles, {".exe", ".msi"}, False),
+                New clsCheckForUpdates.CheckForUpdatesFolder("Lang", ".", clsCheckForUpdates.UpdateFileType.filesWithVersionInside, {".ini"}, False),
+                New clsCheckForUpdates.CheckForUpdatesFolder("Brd", "Brd", clsCheckForUpdates.UpdateFileType.filesWithVersionInside, {".txt", ".ini"}, False)}
+            Dim infos As New clsCheckForUpdates.CheckForUpdatesInfos(MyAppSettings.Glob.KeyWeb_ServerWeb, FTP_USERNAME, FTP_PASSWORD,
+                                                                     strPathWhereToDownload, strApplicationFilesPath, False, subFolders)
+            locUpdateTask = New clsCheckForUpdates.CheckForUpdates(infos)
+        Catch ex As Exception
+            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(ex.Message & "- WebUpdate_2022_Exec", True, "")
+        End Try
+    End Sub
+
+    Private Sub locUpdateTask_onCheckingFile(fileName As String, En_CheckStatus As clsCheckForUpdates.EnumCheckStatus, str_ErrorMessage As String) Handles locUpdateTask.onCheckingFile
+        En_CheckUpdate_Status = En_CheckStatus
+        i32_CheckUpdate_Status = CInt(En_CheckStatus)
+        If En_CheckStatus = clsCheckForUpdates.EnumCheckStatus.not_completed Then
+            i32_WebUpdate_Value += 1
+        ElseIf En_CheckStatus <> clsCheckForUpdates.EnumCheckStatus.error_access_denied Then
+            bln_WebUpdate_Finished = True
+        End If
+    End Sub
+
+    Private Sub locUpdateTask_onSomethingUpdated(untatedfileNames As List(Of String)) Handles locUpdateTask.onSomethingUpdated
+        i32_NumUpdatedFiles = untatedfileNames.Count
+    End Sub
+
+    Private Sub locUpdateTask_onNewProgramVersion(fileName As String) Handles locUpdateTask.onNewProgramVersion
+        i32_NumUpdatedPrograms += 1
+        str_WebUpdate_NewVersionFile = fileName
+        bln_WebUpdate_NewVerNotInstalled = True
+    End Sub
+
+    ''' <summary>
+    ''' Called by the clock timer: shows the progress of the running check, then its result once.
+    ''' </summary>
+    Private Sub WebUpdate_UpdateToolStrip()
+        If Not bln_WebUpdate_DisplayUpdate Then Exit Sub
+        If Not bln_WebUpdate_Finished Then
+            ToolStripProgressBar_WebUpdates.Visible = True
+            ToolStripProgressBar_WebUpdates.Value = i32_WebUpdate_Value Mod (ToolStripProgressBar_WebUpdates.Maximum + 1)
+            ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.Checking", "checking for updates")
+            Exit Sub
+        End If
+        ToolStripProgressBar_WebUpdates.Visible = False
+        Select Case En_CheckUpdate_Status
+            Case clsCheckForUpdates.EnumCheckStatus.completed_OK_already_updated
+                ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.UpToDate", "up to date")
+            Case clsCheckForUpdates.EnumCheckStatus.completed_OK_some_updated
+                ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.FilesUpdated", "files updated:") & " " & i32_NumUpdatedFiles.ToString
+            Case clsCheckForUpdates.EnumCheckStatus.error_ftp_connection
+                ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.FtpError", "FTP connection error")
+            Case clsCheckForUpdates.EnumCheckStatus.error_no_files
+                ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.NoFiles", "no update files")
+            Case Else
+                ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.Error", "update error") & " " & i32_CheckUpdate_Status.ToString
+        End Select
+        If bln_WebUpdate_NewVerNotInstalled Then
+            ToolStripUpdatesStatus.Text = MsgRetrieve("frmMain.WebUpdate.NewVersion", "new version: click to install")
+        End If
+        bln_WebUpdate_DisplayUpdate = False
+    End Sub
+
+    Private Sub ToolStripUpdatesStatus_Click(sender As Object, e As EventArgs) Handles ToolStripUpdatesStatus.Click
+        If Not bln_WebUpdate_NewVerNotInstalled Then Exit Sub
+        Try
+            If MsgBox(MsgRetrieve("frmMain.WebUpdate.ConfirmInstall", "Install the new version now ?"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                Process.Start(str_WebUpdate_NewVersionFile)
+                bln_WebUpdate_NewVerNotInstalled = False
+                System.Windows.Forms.Application.Exit()
+            End If
+        Catch ex As Exception
+            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(ex.Message & "- ToolStripUpdatesStatus_Click", True, "")
+        End Try
+    End Sub
+
+    Private Sub ToolStripComboBox_AutomaticUpdatesEnable_TextChanged(sender As Object, e As EventArgs) Handles ToolStripComboBox_AutomaticUpdatesEnable.TextChanged
+        If Not bln_Accept_AutomaticUpdate_Change Then Exit Sub
+        Try
+            MyAppSettings.Glob.Key_WebUpdates_Automatic = (ToolStripComboBox_AutomaticUpdatesEnable.SelectedIndex <> 1)
+            MyAppSettings.Glob.Save()
+        Catch ex As Exception
+            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(ex.Message & "- ToolStripComboBox_AutomaticUpdatesEnable_TextChanged", True, "")
+        End Try
+    End Sub
+
+#End Region
 
 End Class

@@ -390,7 +390,7 @@ exit_function:
                 If strUM.Length > 1 Then
                     If strUM.Substring(0, 1) = "." Then
                         Strappo = "AnalogGrid.UM" & strUM
-                        strUM = MsgRetrieve(Strappo)
+                        strUM = MsgRetrieve(Strappo, strUM.Substring(1))
                     End If
                 End If
                 If strUM.Length > 0 Then
