@@ -145,13 +145,16 @@ Partial Public Class frmMain
         i32_CheckUpdate_Status = CInt(En_CheckStatus)
         If En_CheckStatus = clsCheckForUpdates.EnumCheckStatus.not_completed Then
             i32_WebUpdate_Value += 1
-        ElseIf En_CheckStatus <> clsCheckForUpdates.EnumCheckStatus.error_access_denied Then
+        ElseIf En_CheckStatus <> clsCheckForUpdates.EnumCheckStatus.error_access_denied AndAlso
+               En_CheckStatus <> clsCheckForUpdates.EnumCheckStatus.completed_OK_some_updated Then
             bln_WebUpdate_Finished = True
         End If
     End Sub
 
+    ''' <summary>Raised after the final status when files were updated: the check ends here, once the count is known.</summary>
     Private Sub locUpdateTask_onSomethingUpdated(untatedfileNames As List(Of String)) Handles locUpdateTask.onSomethingUpdated
         i32_NumUpdatedFiles = untatedfileNames.Count
+        bln_WebUpdate_Finished = True
     End Sub
 
     Private Sub locUpdateTask_onNewProgramVersion(fileName As String) Handles locUpdateTask.onNewProgramVersion
