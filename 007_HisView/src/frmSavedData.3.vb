@@ -69,9 +69,9 @@ Partial Public Class frmSavedData
             'strip off the \ before directory name
             sThisBoardName = sDirectories(iIndex)
 
-            ' LastIndexOf returns -1 when there is no backslash. The +1 then gives 0 and the name
-            ' is kept whole.
-            iLastIndex = sThisBoardName.LastIndexOf("\")
+            ' LastIndexOf returns -1 when there is no directory separator. The +1 then gives 0 and
+            ' the name is kept whole.
+            iLastIndex = sThisBoardName.LastIndexOf(Path.DirectorySeparatorChar)
             iLastIndex = iLastIndex + 1
 
             ' Example: "C:\Data\GenA" has its last "\" at 7, so the name starts at 8 and 12 - 8 =

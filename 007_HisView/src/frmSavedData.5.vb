@@ -270,6 +270,9 @@ Partial Public Class frmSavedData
                             bAddLine = True
                         End If
                         If bAddLine Then
+                            ' Saved rows end with a tab, one field more than the grid has columns:
+                            ' values past the last column are left out.
+                            If arstrCols.Length > theGrid.ColumnCount Then ReDim Preserve arstrCols(theGrid.ColumnCount - 1)
                             theGrid.Rows.Add(arstrCols)
                         End If
 
