@@ -133,7 +133,7 @@ Partial Public Class frmSavedData
 
             ' The tab's name decides which grid is saved, and the first matching branch wins. If
             ' none matches, the empty grid created above is saved as header only.
-            If strTabName.Contains("Event") Then
+            If strTabName.Contains("Events") Then
                 strPathDest = System.IO.Path.Combine(strPathDest, MyAppSettings.Glob.KeyFileEvents)
                 DataGrid = DataGrid_Events
             ElseIf strTabName.Contains("Fast") Then
@@ -142,7 +142,7 @@ Partial Public Class frmSavedData
             ElseIf strTabName.Contains("Slow") Then
                 strPathDest = System.IO.Path.Combine(strPathDest, MyAppSettings.Glob.KeyFileAnalogSlow)
                 DataGrid = DataGrid_Analog_Slow
-            ElseIf strTabName.Contains("OnEvents") Then
+            ElseIf strTabName.Contains("OnEvent") Then
                 strPathDest = System.IO.Path.Combine(strPathDest, MyAppSettings.Glob.KeyFileAnalogOnEvent)
                 DataGrid = DataGrid_Analog_OnEvent
             End If

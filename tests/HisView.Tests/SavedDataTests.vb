@@ -81,6 +81,20 @@ Public Class SavedDataTests
             End Sub)
     End Sub
 
+    ''' <summary>Clicks the cell's content with the mouse, as the user clicks a link.</summary>
+    Private Shared Sub ClickCell(g As DataGridView, col As Integer, row As Integer)
+        Run(Sub()
+                Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(col, row, False)
+                Dim c As Drawing.Rectangle = g(col, row).ContentBounds
+                c.Offset(r.Location)
+                c.Intersect(r)
+                Dim e As New MouseEventArgs(MouseButtons.Left, 1, c.X + c.Width \ 2, c.Y + c.Height \ 2, 0)
+                For Each m As String In {"OnMouseDown", "OnMouseClick", "OnMouseUp"}
+                    GetType(DataGridView).GetMethod(m, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, {e})
+                Next
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub Load_ModbusAndConfigurableBoards_FillTheirGridsAndInfo()
         MakeBoard("DST4601_T100")
@@ -115,6 +129,119 @@ Public Class SavedDataTests
             Close(f)
             File.Delete(columnFile)
             TestEnv.Prepare()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Notes_EditedAndSaved_WriteNotesTxt()
+        Dim dir As String = MakeBoard("DST4601_T200")
+        Dim f As frmSavedData = OpenBoard("DST4601_T200")
+        Try
+            Run(Sub()
+                    f.txtBoardNotes.Text = "Oil changed"
+                    f.btSaveNotes.PerformClick()
+                End Sub)
+            Assert.Equal("Oil changed", File.ReadAllText(Path.Combine(dir, "Notes.txt")))
+            Assert.False(Run(Function() f.btSaveNotes.Enabled))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DateFilter_KeepsTheRowsOfItsDays_RemoveFilterShowsAllAgain()
+        MakeBoard("DST4601_T300")
+        Dim f As frmSavedData = OpenBoard("DST4601_T300")
+        Try
+            Run(Sub()
+                    f.DtPick_From.Value = Days(1).Date
+                    f.DtPick_To.Value = Days(2).Date
+                    f.btFilterExecute.PerformClick()
+                End Sub)
+            Assert.Equal({Ts(Days(1)).ToString(), Ts(Days(2)).ToString()}, Cells(f.DataGrid_Events, 1))
+            Assert.Equal({Ts(Days(1)).ToString(), Ts(Days(2)).ToString()}, Cells(f.DataGrid_Analog_Slow, 0))
+            Assert.Equal({Ts(Days(1)).ToString()}, Cells(f.DataGrid_Analog_OnEvent, 1))
+
+            Run(Sub() f.btFilterExclude.PerformClick())
+            Assert.Equal(Days.Select(Function(d) Ts(d).ToString()), Cells(f.DataGrid_Events, 1))
+            Assert.Equal(3, Run(Function() f.DataGrid_Analog_Fast.Rows.Count))
+            Assert.False(Run(Function() f.btFilterExclude.Enabled))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Links_EventAndItsAnalogRow_JumpToEachOther()
+        MakeBoard("DST4601_T400")
+        Dim f As frmSavedData = OpenBoard("DST4601_T400")
+        Try
+            Assert.Equal({"", "View Analog Data", ""}, Cells(f.DataGrid_Events, 0))
+            Assert.Equal({"Event"}, Cells(f.DataGrid_Analog_OnEvent, 0))
+
+            ClickCell(f.DataGrid_Events, 0, 1)
+            Assert.Equal({3, 0}, Run(Function() {f.TCS.SelectedIndex, f.DataGrid_Analog_OnEvent.CurrentCell.RowIndex}))
+
+            Run(Sub() f.DataGrid_Events.CurrentCell = f.DataGrid_Events(2, 2))
+            ClickCell(f.DataGrid_Analog_OnEvent, 0, 0)
+            Assert.Equal({0, 1}, Run(Function() {f.TCS.SelectedIndex, f.DataGrid_Events.CurrentCell.RowIndex}))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SaveInFile_OnTheAnalogOnEventTab_WritesThatGrid()
+        MakeBoard("DST4601_T500")
+        Dim outFile As String = Path.Combine(TestEnv.DataFolder, "Out", "onevent.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(outFile))
+        File.Delete(outFile)
+        Dim f As frmSavedData = OpenBoard("DST4601_T500")
+        Try
+            ' The designer hides the button (Visible = False); it is shown here to be clicked.
+            Run(Sub()
+                    f.TCS.SelectedTab = f.Tab_Analog_OnEvent
+                    f.ButtonSave.Visible = True
+                End Sub)
+            Dim job = Start(Sub() f.ButtonSave.PerformClick())
+            AnswerFileDialog(outFile)
+            Assert.Equal("Text written to file", Answer("OK"))
+            Wait(job)
+            Dim lines As String() = File.ReadAllLines(outFile)
+            Assert.StartsWith("Col_Flag_Event" & vbTab & "AE_Col_TimeStamp" & vbTab, lines(0))
+            Assert.Equal({"Event", Ts(Days(1)).ToString()}, lines.Skip(1).Single().Split(CChar(vbTab)).Take(2))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportCsv_WritesFastSlowAndLinkedEventsBesideTheChosenName()
+        MakeBoard("DST4601_T600")
+        Dim outDir As String = Path.Combine(TestEnv.DataFolder, "Out")
+        Directory.CreateDirectory(outDir)
+        For Each x As String In Directory.GetFiles(outDir, "t600*")
+            File.Delete(x)
+        Next
+        Dim f As frmSavedData = OpenBoard("DST4601_T600")
+        Try
+            Dim job = Start(Sub() f.bt_Export.PerformClick())
+            Assert.Equal("Do you want to export Data in csv format ?", Answer("Yes"))
+            AnswerFileDialog(Path.Combine(outDir, "t600.csv"))
+            Assert.EndsWith(" 3", Answer("OK"))
+            Wait(job)
+            Assert.Equal({"t600_AnFast.csv", "t600_AnSlow.csv", "t600_Events.csv"}, Directory.GetFiles(outDir, "t600*").Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
+            Dim fast As String() = File.ReadAllLines(Path.Combine(outDir, "t600_AnFast.csv"))
+            Assert.StartsWith("AF_Col_TimeStamp;AF_Col_DateTime;", fast(0))
+            Assert.Equal(Days.Select(Function(d) Ts(d).ToString()), fast.Skip(1).Select(Function(l) l.Split(";"c)(0)))
+            ' An event row carries the analog row of its time; the others have empty fields in its place.
+            Dim events As String() = File.ReadAllLines(Path.Combine(outDir, "t600_Events.csv"))
+            Assert.StartsWith("Col_TimeStamp;Col_DateTime;Col_EID;", events(0))
+            Assert.StartsWith(Ts(Days(1)) & ";", events(2))
+            Assert.Contains(";" & Ts(Days(1)) & ";" & Days(1).ToString() & ";25;35;", events(2))
+            Assert.EndsWith(";;;;;", events(1))
+        Finally
+            Close(f)
         End Try
     End Sub
 
