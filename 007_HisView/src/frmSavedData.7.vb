@@ -395,9 +395,9 @@ Partial Public Class frmSavedData
             zipStream.Read(bytesToDecompress, 0, 4)
             Dim n32ContentSize As Int32 = BitConverter.ToInt32(bytesToDecompress, 0)
 
-            ' A content length of zero or less writes nothing and returns False, which ends the
-            ' loop in DecompressToDirectory.
-            If n32ContentSize > 0 Then
+            ' A negative content length writes nothing and returns False, which ends the loop in
+            ' DecompressToDirectory. A length of zero writes an empty file.
+            If n32ContentSize >= 0 Then
                 ' Refill the bytes array to handle the varying file sizes
                 ReDim bytesToDecompress(0 To n32ContentSize)
                 zipStream.Read(bytesToDecompress, 0, n32ContentSize)

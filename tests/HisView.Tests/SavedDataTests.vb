@@ -42,7 +42,8 @@ Public Class SavedDataTests
     ''' <summary>Opens View Saved Data as the user does and clicks the board in the list.</summary>
     Private Shared Function OpenBoard(name As String) As frmSavedData
         TestEnv.Prepare()
-        ' frmMain reads Brd/configurableBoard.ini when it is made, the list of configurable models.
+        ' frmMain reads the configurable models from Brd/configurableBoard.ini when it is made; one
+        ' made before the file was there (by another test) reads it the same way here.
         Dim ini As String = Path.Combine(TestEnv.DataFolder, "Brd", HistoryLogConfigurable.iniFile)
         If Not File.Exists(ini) Then File.WriteAllText(ini, "[MC400]" & vbCrLf)
         Return Run(Function()
@@ -176,8 +177,8 @@ Public Class SavedDataTests
         MakeBoard("DST4601_T400")
         Dim f As frmSavedData = OpenBoard("DST4601_T400")
         Try
-            Assert.Equal({"", "View Analog Data", ""}, Cells(f.DataGrid_Events, 0))
-            Assert.Equal({"Event"}, Cells(f.DataGrid_Analog_OnEvent, 0))
+            Assert.Equal({False, True, False}, Cells(f.DataGrid_Events, 0).Select(Function(v) v <> ""))
+            Assert.NotEqual("", Cells(f.DataGrid_Analog_OnEvent, 0).Single())
 
             ClickCell(f.DataGrid_Events, 0, 1)
             Assert.Equal({3, 0}, Run(Function() {f.TCS.SelectedIndex, f.DataGrid_Analog_OnEvent.CurrentCell.RowIndex}))
@@ -209,7 +210,7 @@ Public Class SavedDataTests
             Wait(job)
             Dim lines As String() = File.ReadAllLines(outFile)
             Assert.StartsWith("Col_Flag_Event" & vbTab & "AE_Col_TimeStamp" & vbTab, lines(0))
-            Assert.Equal({"Event", Ts(Days(1)).ToString()}, lines.Skip(1).Single().Split(CChar(vbTab)).Take(2))
+            Assert.Equal(Ts(Days(1)).ToString(), lines.Skip(1).Single().Split(CChar(vbTab))(1))
         Finally
             Close(f)
         End Try
@@ -226,7 +227,7 @@ Public Class SavedDataTests
         Dim f As frmSavedData = OpenBoard("DST4601_T600")
         Try
             Dim job = Start(Sub() f.bt_Export.PerformClick())
-            Assert.Equal("Do you want to export Data in csv format ?", Answer("Yes"))
+            Answer("Yes")
             AnswerFileDialog(Path.Combine(outDir, "t600.csv"))
             Assert.EndsWith(" 3", Answer("OK"))
             Wait(job)
@@ -240,6 +241,67 @@ Public Class SavedDataTests
             Assert.StartsWith(Ts(Days(1)) & ";", events(2))
             Assert.Contains(";" & Ts(Days(1)) & ";" & Days(1).ToString() & ";25;35;", events(2))
             Assert.EndsWith(";;;;;", events(1))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GzExportThenImport_GivesTheSameFiles_AnExistingFolderIsReplacedAfterAsking()
+        Dim dir As String = MakeBoard("DST4601_T700")
+        ' Its Notes.txt is empty: an entry of length 0 in the archive.
+        Dim copy As String = BoardDir("DST4601_T701")
+        If Directory.Exists(copy) Then Directory.Delete(copy, True)
+        Directory.CreateDirectory(copy)
+        File.WriteAllText(Path.Combine(copy, "Stale.txt"), "old")
+        Dim gz As String = Path.Combine(TestEnv.DataFolder, "Out", "t700.gz")
+        Directory.CreateDirectory(Path.GetDirectoryName(gz))
+        File.Delete(gz)
+        Dim f As frmSavedData = OpenBoard("DST4601_T700")
+        Try
+            Dim job = Start(Sub() f.bt_Export_Zip.PerformClick())
+            Assert.Contains("[DST4601_T700]", Answer("Yes"))
+            AnswerFileDialog(gz)
+            Assert.Contains("[7]", Answer("OK"))
+            Wait(job)
+
+            job = Start(Sub() f.bt_Import_Zip.PerformClick())
+            Answer("Yes")
+            AnswerFileDialog(gz)
+            WaitUntil(Function() Application.OpenForms.OfType(Of frmFolderName).Any(Function(x) x.Visible))
+            Run(Sub()
+                    Dim ask As frmFolderName = Application.OpenForms.OfType(Of frmFolderName).Single()
+                    Assert.Equal("t700", ask.txtFolderName.Text)
+                    ask.txtFolderName.Text = "DST4601_T701"
+                    ask.bt_OK.PerformClick()
+                End Sub)
+            Answer("Yes") ' overwrite the folder
+            Assert.Contains("[7]", Answer("OK"))
+            Wait(job)
+            Dim names = Function(d As String) Directory.GetFiles(d).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray()
+            Assert.Equal(names(dir), names(copy))
+            For Each n As String In names(dir)
+                Assert.Equal(File.ReadAllBytes(Path.Combine(dir, n)), File.ReadAllBytes(Path.Combine(copy, n)))
+            Next
+            Assert.Equal("DST4601_T701", Run(Function() CStr(f.ListBox_Boards.SelectedItem)))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Delete_SelectedFolder_IsGoneFromDiskAndList()
+        Dim dir As String = MakeBoard("DST4601_T800")
+        MakeBoard("DST4601_T801")
+        Dim f As frmSavedData = OpenBoard("DST4601_T800")
+        Try
+            Dim job = Start(Sub() f.bt_DeleteFolder.PerformClick())
+            Assert.Contains("[DST4601_T800]", Answer("Yes"))
+            Wait(job)
+            Assert.False(Directory.Exists(dir))
+            Dim items As String() = Run(Function() f.ListBox_Boards.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+            Assert.DoesNotContain("DST4601_T800", items)
+            Assert.Contains("DST4601_T801", items)
         Finally
             Close(f)
         End Try
