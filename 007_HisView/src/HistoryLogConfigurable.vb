@@ -96,7 +96,7 @@ Public Class HistoryLogConfigurable
     ''' <summary>
     ''' Shared by every instance; Load_INI appends each section name to it, separated by commas.
     ''' </summary>
-    Public Shared boardConfigured As String
+    Public Shared boardConfigured As String = String.Empty
     Public ModbusTcpSock As LibModbusTCP
 
     Private EnMsgErr As EnumMessageErrors

@@ -76,7 +76,10 @@ Partial Public Class frmMain
                     blnDownloading = True
 
                     ' The connect tab is added first, so it stays the first tab. The other tabs
-                    ' follow in the order they are added below.
+                    ' follow in the order they are added below. The focus (the clicked button on
+                    ' TabConnect) goes to the tab control itself first: on Mono, removing the tab
+                    ' that holds the focus moves it into the emptied tab control, which throws.
+                    TC1.Select()
                     TC1.Controls.Clear()
                     ' Layout stays suspended until the ResumeLayout of whichever branch runs.
                     TC1.SuspendLayout()
