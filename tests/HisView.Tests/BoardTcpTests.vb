@@ -1,0 +1,136 @@
+''' <summary>
+''' Starts the board stand-in (stubs/modbus_board.py, a DST4601) on a port of its own, and stops it.
+''' </summary>
+Public Class BoardStandIn
+    Implements IDisposable
+
+    Public Const Port As Integer = 15020
+    Private ReadOnly proc As Process
+
+    Public Sub New()
+        Dim dir As String = Path.GetDirectoryName(GetType(BoardStandIn).Assembly.Location)
+        Do Until File.Exists(Path.Combine(dir, "stubs", "modbus_board.py"))
+            dir = Path.GetDirectoryName(dir)
+        Loop
+        Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(dir, "stubs", "modbus_board.py") & """ --port " & Port) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        proc = Process.Start(psi)
+        proc.StandardOutput.ReadLine()      ' one line once it listens
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        proc.Kill()
+        proc.WaitForExit()
+    End Sub
+
+End Class
+
+Public Class BoardTcpTests
+    Implements IClassFixture(Of BoardStandIn)
+
+    Private Const Serial As String = "00A1B2C3D4E5"
+
+    ''' <summary>Ethernet tab, 127.0.0.1 and the port, Communication / Connect.</summary>
+    Private Shared Sub Connect(port As Integer)
+        Run(Sub()
+                Main.TabControlInterface.SelectedIndex = 1
+                Main.txt_IPAddress.Text = "127.0.0.1"
+                Main.txt_TcpPort.Text = port.ToString
+                Main.ConnettiToolStripMenuItem.PerformClick()
+            End Sub)
+    End Sub
+
+    Private Shared Sub Disconnect()
+        Run(Sub() Main.DisconnectToolStripMenuItem.PerformClick())
+    End Sub
+
+    ''' <summary>Download Data as a click does it: the button takes the focus first.</summary>
+    Private Shared Sub ClickDownload()
+        Main.btDownload.Select()
+        Main.btDownload.PerformClick()
+    End Sub
+
+    Private Shared Function ShowMain() As String
+        TestEnv.Prepare()
+        Run(Sub() Main.Show())
+        Return TestEnv.ErrorLogText()
+    End Function
+
+    ''' <summary>What the error log gained: the program logs its errors with their stack (at HisView...).</summary>
+    Private Shared Function NewLog(logBefore As String) As String
+        Return TestEnv.ErrorLogText().Substring(logBefore.Length)
+    End Function
+
+    <Fact>
+    Public Sub Connect_IdentifiesTheBoard_AndPollsIt()
+        Dim logBefore As String = ShowMain()
+        Try
+            Connect(BoardStandIn.Port)
+            Assert.Equal("DST4601", Run(Function() Main.txtBoardType.Text))
+            Assert.Contains("FW03-0040-V1.07", Run(Function() Main.txtBoardCode.Text))
+            Assert.Equal(Serial, Run(Function() Main.txtIdCode.Text))
+            Assert.Equal("NORTH PLANT 2", Run(Function() Main.txtBoardPlantName.Text))
+            Assert.NotNull(Run(Function() Main.PicBoard.Image))
+            WaitUntil(Function() CInt(Main.StripRxCounter.Text.Split("/"c)(0)) >= 3)
+            Assert.EndsWith("/0", Run(Function() Main.StripRxCounter.Text))
+        Finally
+            Disconnect()
+        End Try
+        Assert.DoesNotContain("at HisView.", NewLog(logBefore))
+    End Sub
+
+    <Fact>
+    Public Sub Download_AllData_SavesTheDecodedRecords_ThenOnlyNewDataAddsNone()
+        Dim logBefore As String = ShowMain()
+        Dim folder As String = Path.Combine(TestEnv.DataFolder, "Data", "DST4601_" & Serial)
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Dim files As String() = {"Events.txt", "An_Fast.txt", "An_Slow.txt", "An_OnEve.txt"}
+        Dim ok As String = Run(Function() Main.MsgRetrieve("frmMain.ExecutedOk", "Executed successfully"))
+        Try
+            Connect(BoardStandIn.Port)
+            Run(Sub() Main.RB_Dn_All.Checked = True)
+            Dim job As IAsyncResult = Start(AddressOf ClickDownload)
+            Assert.Equal(ok, Answer("OK"))
+            Wait(job)
+
+            Assert.Equal({5, 3, 2, 2}, files.Select(Function(f) File.ReadAllLines(Path.Combine(folder, f)).Length).ToArray())
+            Assert.Equal("FW03-0040-V1.07", File.ReadAllText(Path.Combine(folder, "Firmware.txt")))
+            Assert.Equal("NORTH PLANT 2", File.ReadAllText(Path.Combine(folder, "PlantName.txt")))
+            ' Oldest first, in the grid as in the file.
+            Dim ev As String() = Run(Function() Main.DataGrid_Events.Rows.Cast(Of DataGridViewRow).Select(
+                                     Function(r) CStr(r.Cells(5).Value & "|" & r.Cells(4).Value & "|" & r.Cells(6).Value)).ToArray())
+            Assert.Equal({"Mains failure| |", "Engine start| |", "Low oil pressure|A005|", "Configurable alarm|U010|Pump room flooded",
+                          "Engine stop| |"}, ev)
+            Assert.Equal({"3", "2"}, {File.ReadAllLines(Path.Combine(folder, "Events.txt")).First().Split(CChar(vbTab))(2),
+                                      File.ReadAllLines(Path.Combine(folder, "Events.txt")).Last().Split(CChar(vbTab))(2)})
+            Dim fast As String() = Run(Function() Enumerable.Range(3, 21).Select(Function(c) CStr(Main.DataGrid_Analog_Fast.Rows(0).Cells(c).Value)).ToArray())
+            Assert.Equal({"400 V", "401 V", "399 V", Format(50.0, "0.0") & " Hz"}, fast.Take(4).ToArray())
+            Assert.Equal({Format(20.0, "0.0") & " kvar", "82 kVA", Format(0.85, "0.00"), Run(Function() Main.MsgRetrieve("AnalogGrid.LoadType.Inductive", "Lagging")),
+                          Format(24.5, "0.0") & " V"}, fast.Skip(12).Take(5).ToArray())
+            Assert.Equal({5, 3, 2, 2}, Run(Function() {Main.DataGrid_Events.Rows.Count, Main.DataGrid_Analog_Fast.Rows.Count,
+                                                       Main.DataGrid_Analog_Slow.Rows.Count, Main.DataGrid_Analog_OnEvent.Rows.Count}))
+
+            Run(Sub() Main.RB_Dn_Only_New.Checked = True)
+            job = Start(AddressOf ClickDownload)
+            Assert.Equal(ok, Answer("OK"))
+            Wait(job)
+            Assert.Equal({5, 3, 2, 2}, files.Select(Function(f) File.ReadAllLines(Path.Combine(folder, f)).Length).ToArray())
+            Assert.Equal("0", Run(Function() Main.txt_N_TotalRecords_New.Text))
+            Run(Sub() Main.ShowSlowAnalogToolStripMenuItem.PerformClick())
+            Assert.Equal("Tab_Analog_Slow", Run(Function() Main.TC1.SelectedTab.Name))
+        Finally
+            Disconnect()
+        End Try
+        Assert.DoesNotContain("at HisView.", NewLog(logBefore))
+    End Sub
+
+    <Fact>
+    Public Sub Connect_WhereNoBoardListens_ShowsTheConnectionError()
+        Dim logBefore As String = ShowMain()
+        Connect(BoardStandIn.Port + 9)
+        Assert.Equal(Run(Function() Main.MsgRetrieve("frmMain.ConnectionError", "Connection error !")), Run(Function() Main.lblMessage.Text))
+        Assert.False(Run(Function() Main.btDownload.Enabled))
+        Assert.DoesNotContain("- OpenBoardConnection -", NewLog(logBefore))
+    End Sub
+
+End Class
