@@ -9,4 +9,4 @@ if [ -z "$DISPLAY" ]; then
   sleep 1
 fi
 export MONO_IOMAP=all
-dotnet test HisView.slnx "$@"
+dotnet test HisView.slnx -m:1 "$@"

@@ -8,6 +8,7 @@ Public Class StartTests
         Dim logBefore As String = TestEnv.ErrorLogText()
 
         Dim menus As String() = Run(Function()
+                                        HisView.My.MyProject.Forms.frmMain = Nothing
                                         Dim f As frmMain = HisView.My.MyProject.Forms.frmMain
                                         f.Show()
                                         Application.DoEvents()
