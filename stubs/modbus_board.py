@@ -1,5 +1,5 @@
 #!/usr/bin/env python3
-"""Stand-in for a generator-controller board that HisView talks to over Modbus TCP.
+"""Stand-in for a generator-controller board that HisView talks to over Modbus TCP or Modbus RTU.
 
 This is not the board's firmware: it is a small Modbus slave written from what HisView sends and
 parses (LibModbusTCP.vb, frmMain.8/9/10/11/12.vb). It holds the board's registers and history
@@ -9,17 +9,21 @@ the next read of the events or analog area returns (events and fast analogs inde
 on-event 2000+i; index N the newest, 1 the oldest).
 
     python3 stubs/modbus_board.py --port 15020 [--board stubs/DST4601.json]
+    python3 stubs/modbus_board.py --rtu /tmp/ttyB [--address 1]    (one end of a socat pty pair)
 
 Register addresses here and in the data file are the program's 1-based numbers; the wire carries
-n-1. Board (the registers and the function codes) is kept apart from the TCP framing (serve_tcp).
+n-1. Board (the registers and the function codes) is kept apart from the TCP framing (serve_tcp)
+and the RTU framing (serve_rtu).
 """
 import argparse
 import datetime
 import json
 import os
+import select
 import socketserver
 import struct
 import threading
+import tty
 
 ILLEGAL_FUNCTION, ILLEGAL_ADDRESS, ILLEGAL_VALUE = 1, 2, 3
 
@@ -174,15 +178,52 @@ def serve_tcp(board, port):
         server.serve_forever()
 
 
+def crc16(data):
+    """Modbus RTU CRC-16: start 0xFFFF, reflected polynomial 0xA001."""
+    crc = 0xFFFF
+    for b in data:
+        crc ^= b
+        for _ in range(8):
+            crc = crc >> 1 ^ 0xA001 if crc & 1 else crc >> 1
+    return crc
+
+
+def serve_rtu(board, device, address):
+    """Modbus RTU on a serial device (here a pty): a frame is address, PDU and CRC (low byte first).
+    A frame is complete once its CRC checks; a pause of 50 ms drops a partial one. Frames for
+    another address get no answer, as on a real bus."""
+    fd = os.open(device, os.O_RDWR | os.O_NOCTTY)
+    tty.setraw(fd)
+    print("board stand-in on %s, address %d" % (device, address), flush=True)
+    buf = b""
+    while True:
+        if not select.select([fd], [], [], 0.05)[0]:
+            buf = b""
+            continue
+        buf += os.read(fd, 512)
+        if len(buf) < 4 or crc16(buf[:-2]) != buf[-2] | buf[-1] << 8:
+            continue
+        frame, buf = buf, b""
+        if frame[0] != address:
+            continue
+        reply = bytes([address]) + board.handle(frame[1:-2])
+        os.write(fd, reply + struct.pack("<H", crc16(reply)))
+
+
 def main():
     here = os.path.dirname(os.path.abspath(__file__))
-    p = argparse.ArgumentParser(description="Modbus TCP stand-in for a generator-controller board")
+    p = argparse.ArgumentParser(description="Modbus TCP / RTU stand-in for a generator-controller board")
     p.add_argument("--port", type=int, default=15020, help="TCP port, at most 32767 (default 15020)")
+    p.add_argument("--rtu", metavar="DEVICE", help="serve Modbus RTU on this serial device (a pty) instead of TCP")
+    p.add_argument("--address", type=int, default=1, help="Modbus RTU slave address (default 1)")
     p.add_argument("--board", default=os.path.join(here, "DST4601.json"), help="board data file")
     args = p.parse_args()
     with open(args.board, encoding="utf-8") as f:
         board = Board(json.load(f))
-    serve_tcp(board, args.port)
+    if args.rtu:
+        serve_rtu(board, args.rtu, args.address)
+    else:
+        serve_tcp(board, args.port)
 
 
 if __name__ == "__main__":
