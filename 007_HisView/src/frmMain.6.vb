@@ -631,8 +631,8 @@ next_iCol:
                     Case Else
                         .StopBits = StopBits.One
                 End Select
-                ' DataReceived is raised as soon as a single byte is buffered.
-                .ReceivedBytesThreshold = 1
+                ' ReceivedBytesThreshold keeps its default of 1 (DataReceived on a single buffered
+                ' byte): Mono's SerialPort throws NotImplementedException on reading or setting it.
                 ' Unknown handshake positions fall back to None.
                 Select Case cboHandshake.SelectedIndex
                     Case 0
