@@ -9,4 +9,8 @@ if [ -z "$DISPLAY" ]; then
   sleep 1
 fi
 export MONO_IOMAP=all
+# The serial tests open a pty: stubs/ptyshim.c lets Mono's SerialPort set its modem lines there.
+mkdir -p stubs/bin
+gcc -shared -fPIC -O2 -o stubs/bin/libptyshim.so stubs/ptyshim.c -ldl
+export LD_PRELOAD="$PWD/stubs/bin/libptyshim.so${LD_PRELOAD:+ $LD_PRELOAD}"
 dotnet test HisView.slnx -m:1 "$@"
