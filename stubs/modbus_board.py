@@ -8,6 +8,13 @@ record selection: the value written to the selector register (holding 19) choose
 the next read of the events or analog area returns (events and fast analogs index i, slow 1000+i,
 on-event 2000+i; index N the newest, 1 the oldest).
 
+A board whose archives HisView reads through configurableBoard.ini (MC400.json plays an MC400) has
+a "configurable" section instead: a 0x17 request writes a selector register and reads the area
+after it. Writing an archive's select value + 1 to the configuration selector gives that archive's
+configuration (record count, max records, record size in bytes, pretrigger flags, field count, field
+codes); writing select + i to the record selector gives record i, packed by the field sizes (big
+endian, high word first); writing an alarm index to the alarm selector gives that alarm's text.
+
     python3 stubs/modbus_board.py --port 15020 [--board stubs/DST4601.json]
 
 Register addresses here and in the data file are the program's 1-based numbers; the wire carries
@@ -57,14 +64,24 @@ class Board:
         plant = data["plant_name"]
         for i, w in enumerate(text_words(plant["text"], plant["registers"])):
             self.tables["holding"][plant["at"] + i] = w
-        self.selector = data["selector"]
-        self.tables["holding"].setdefault(self.selector, 0)
+        self.selector = data.get("selector")
+        if self.selector is not None:
+            self.tables["holding"].setdefault(self.selector, 0)
         self.archives = {name: [[timestamp(r["time"]) & 0xFFFF, timestamp(r["time"]) >> 16] + r["words"]
-                                for r in data[name]] for name in ("events", "fast", "slow", "on_event")}
-        self.counts_at = data["counts_at"]  # input registers: fast, slow, on-event, events
-        self.areas = data["areas"]  # events / analogs: table, first register, registers
-        self.alarm_at = data["alarm_area"]  # index, type, code, 20 registers of text
-        self.alarms = data["alarms"]
+                                for r in data[name]] for name in ("events", "fast", "slow", "on_event") if name in data}
+        self.counts_at = data.get("counts_at")  # input registers: fast, slow, on-event, events
+        self.areas = data.get("areas", {})  # events / analogs: table, first register, registers
+        self.alarm_at = data.get("alarm_area")  # index, type, code, 20 registers of text
+        self.alarms = data.get("alarms", [])
+        conf = data.get("configurable", {})
+        self.conf_archives = sorted(conf.get("archives", []), key=lambda a: -a["select"])
+        self.alarm_texts = conf.get("alarm_texts", {})
+        self.selected_areas = []  # selector register, first register read, words for the selected value
+        for name, words in (("conf", self.archive_configuration), ("record", self.archive_record),
+                            ("alarm", self.alarm_text)):
+            if name in conf:
+                self.tables["holding"].setdefault(conf[name]["select"], 0)
+                self.selected_areas.append((conf[name]["select"], conf[name]["first"], words))
         self.alarm_index = 0
         self.lock = threading.Lock()
 
@@ -78,15 +95,40 @@ class Board:
             raise ModbusException(ILLEGAL_VALUE)
         return records[i - 1]
 
+    def archive_configuration(self, value):
+        for a in self.conf_archives:
+            if a["select"] + 1 == value:
+                return [value, len(a["records"]), a["max_records"], sum(size for _, size in a["fields"]),
+                        a["pretrigger_flags"], 0, 0, 0, 0, 0, len(a["fields"])] + [code for code, _ in a["fields"]]
+        raise ModbusException(ILLEGAL_VALUE)
+
+    def archive_record(self, value):
+        for a in self.conf_archives:  # the highest select value below the one written
+            if value > a["select"]:
+                i = value - a["select"]
+                if not 1 <= i <= len(a["records"]):
+                    raise ModbusException(ILLEGAL_VALUE)
+                data = b"".join((timestamp(v) if isinstance(v, str) else v % (1 << 8 * size)).to_bytes(size, "big")
+                                for (_, size), v in zip(a["fields"], a["records"][i - 1]))
+                return list(struct.unpack(">%dH" % (len(data) // 2), data))
+        raise ModbusException(ILLEGAL_VALUE)
+
+    def alarm_text(self, value):
+        return text_words(self.alarm_texts.get(str(value), ""), 20)
+
     def read_register(self, table, addr):
+        for select, first, words_of in self.selected_areas:
+            if table == "holding" and first <= addr < first + 125:
+                words = words_of(self.tables["holding"][select])
+                return words[addr - first] if addr - first < len(words) else 0
         for name, area in self.areas.items():
             if area["table"] == table and area["first"] <= addr < area["first"] + area["registers"]:
                 words = self.selected_record(name)
                 k = addr - area["first"]
                 return words[k] if k < len(words) else 0
-        if table == "input" and self.counts_at <= addr < self.counts_at + 4:
+        if table == "input" and self.counts_at is not None and self.counts_at <= addr < self.counts_at + 4:
             return len(self.archives[("fast", "slow", "on_event", "events")[addr - self.counts_at]])
-        if table == "holding" and self.alarm_at <= addr < self.alarm_at + 23:
+        if table == "holding" and self.alarm_at is not None and self.alarm_at <= addr < self.alarm_at + 23:
             alarm = self.alarms[self.alarm_index] if self.alarm_index < len(self.alarms) else None
             if alarm is None:
                 raise ModbusException(ILLEGAL_VALUE)
@@ -103,7 +145,7 @@ class Board:
         for a, v in zip(range(addr, addr + len(values)), values):
             if a == self.alarm_at:
                 self.alarm_index = v
-            elif a == self.alarm_at + 2:  # an alarm code: the first alarm with that code
+            elif self.alarm_at is not None and a == self.alarm_at + 2:  # an alarm code: the first alarm with that code
                 codes = [al["code"] for al in self.alarms]
                 self.alarm_index = codes.index(v) if v in codes else len(codes)
             elif a in self.tables["holding"]:
