@@ -863,7 +863,11 @@ Public Class HistoryLogConfigurable
                                                     identificativoNum = "0" & identificativoNum
                                                 End If
 
-                                                str_result_exc = str_result_exc & identificativoTesto & identificativoNum
+                                                ' The fast analog archive leaves event codes out of its header line and
+                                                ' grid columns, so its rows leave them out too; there the fields before
+                                                ' the code alone are compared with the last saved line.
+                                                Dim eventCodeShown As Boolean = writeRegistersValue <> Me.boardParameter(AnalogWriteRegistersVal)
+                                                If eventCodeShown Then str_result_exc = str_result_exc & identificativoTesto & identificativoNum
                                                 ' Only the text built so far is compared as a prefix
                                                 ' of the last saved line: the fields before the
                                                 ' event code plus the code itself. An empty
@@ -882,7 +886,7 @@ Public Class HistoryLogConfigurable
 
                                                 End If
 
-                                                If subSet <> differenceRead Then
+                                                If subSet <> differenceRead And eventCodeShown Then
                                                     str_result_exc = str_result_exc & vbTab &
                                                                      identificativoCampion & vbTab
                                                 End If
@@ -2192,9 +2196,10 @@ Public Class HistoryLogConfigurable
     End Function
 
     ''' <summary>
-    ''' Each register holds two characters, low byte first: &amp;H4241 reads "AB". Reading stops at
-    ''' the first zero register or the end of the array, with indexes from i32_Spiaz to NumRegister
-    ''' inclusive. Chr maps bytes above 127 through the current ANSI code page.
+    ''' Each register holds two characters, low byte first: &amp;H4241 reads "AB"; a zero byte (the
+    ''' padding of a text of odd length) adds nothing. Reading stops at the first zero register or the
+    ''' end of the array, with indexes from i32_Spiaz to NumRegister inclusive. Chr maps bytes above
+    ''' 127 through the current ANSI code page.
     ''' </summary>
     Public Function readText(ByVal p_lngWords() As Integer, ByVal i32_Spiaz As Integer, ByVal NumRegister As Integer) As String
         Dim i32_Idx As Integer
@@ -2210,7 +2215,7 @@ Public Class HistoryLogConfigurable
                 If p_lngWords(i32_Idx) = 0 Then Exit For
                 s_carL = Chr(p_lngWords(i32_Idx) \ 256)
                 s_carR = Chr(p_lngWords(i32_Idx) Mod 256)
-                s_testo = s_testo & s_carR & s_carL
+                s_testo = s_testo & (s_carR & s_carL).Replace(Chr(0), "")
             Next
         End If
 
