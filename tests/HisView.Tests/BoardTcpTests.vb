@@ -1,5 +1,6 @@
 ''' <summary>
-''' Starts the board stand-in (stubs/modbus_board.py, a DST4601) on a port of its own, and stops it.
+''' Starts the board stand-in (stubs/modbus_board.py, a DST4601, or the board of another data file in
+''' stubs/) on a port of its own, and stops it.
 ''' </summary>
 Public Class BoardStandIn
     Implements IDisposable
@@ -8,11 +9,16 @@ Public Class BoardStandIn
     Private ReadOnly proc As Process
 
     Public Sub New()
+        Me.New("DST4601.json", Port)
+    End Sub
+
+    Protected Sub New(boardFile As String, tcpPort As Integer)
         Dim dir As String = Path.GetDirectoryName(GetType(BoardStandIn).Assembly.Location)
         Do Until File.Exists(Path.Combine(dir, "stubs", "modbus_board.py"))
             dir = Path.GetDirectoryName(dir)
         Loop
-        Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(dir, "stubs", "modbus_board.py") & """ --port " & Port) With {
+        Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(dir, "stubs", "modbus_board.py") & """ --port " & tcpPort &
+                                        " --board """ & Path.Combine(dir, "stubs", boardFile) & """") With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         proc = Process.Start(psi)
         proc.StandardOutput.ReadLine()      ' one line once it listens
@@ -31,7 +37,7 @@ Public Class BoardTcpTests
     Private Const Serial As String = "00A1B2C3D4E5"
 
     ''' <summary>Ethernet tab, 127.0.0.1 and the port, Communication / Connect.</summary>
-    Private Shared Sub Connect(port As Integer)
+    Friend Shared Sub Connect(port As Integer)
         Run(Sub()
                 Main.TabControlInterface.SelectedIndex = 1
                 Main.txt_IPAddress.Text = "127.0.0.1"
@@ -40,24 +46,24 @@ Public Class BoardTcpTests
             End Sub)
     End Sub
 
-    Private Shared Sub Disconnect()
+    Friend Shared Sub Disconnect()
         Run(Sub() Main.DisconnectToolStripMenuItem.PerformClick())
     End Sub
 
     ''' <summary>Download Data as a click does it: the button takes the focus first.</summary>
-    Private Shared Sub ClickDownload()
+    Friend Shared Sub ClickDownload()
         Main.btDownload.Select()
         Main.btDownload.PerformClick()
     End Sub
 
-    Private Shared Function ShowMain() As String
+    Friend Shared Function ShowMain() As String
         TestEnv.Prepare()
         Run(Sub() Main.Show())
         Return TestEnv.ErrorLogText()
     End Function
 
     ''' <summary>What the error log gained: the program logs its errors with their stack (at HisView...).</summary>
-    Private Shared Function NewLog(logBefore As String) As String
+    Friend Shared Function NewLog(logBefore As String) As String
         Return TestEnv.ErrorLogText().Substring(logBefore.Length)
     End Function
 

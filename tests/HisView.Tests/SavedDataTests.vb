@@ -42,13 +42,8 @@ Public Class SavedDataTests
     ''' <summary>Opens View Saved Data as the user does and clicks the board in the list.</summary>
     Private Shared Function OpenBoard(name As String) As frmSavedData
         TestEnv.Prepare()
-        ' frmMain reads the configurable models from Brd/configurableBoard.ini when it is made; one
-        ' made before the file was there (by another test) reads it the same way here.
-        Dim ini As String = Path.Combine(TestEnv.DataFolder, "Brd", HistoryLogConfigurable.iniFile)
-        If Not File.Exists(ini) Then File.WriteAllText(ini, "[MC400]" & vbCrLf)
         Return Run(Function()
                        Main.Show()
-                       If HistoryLogConfigurable.boardConfigured Is Nothing Then Dim h As New HistoryLogConfigurable()
                        Main.btSavedData.PerformClick()
                        Dim f As frmSavedData = HisView.My.MyProject.Forms.frmSavedData
                        f.ListBox_Boards.SelectedIndex = f.ListBox_Boards.Items.IndexOf(name)
@@ -99,17 +94,15 @@ Public Class SavedDataTests
     <Fact>
     Public Sub Load_ModbusAndConfigurableBoards_FillTheirGridsAndInfo()
         MakeBoard("DST4601_T100")
-        ' A configurable board: the first line of each file holds its field codes, MC400_Column.txt
-        ' (Brd) their captions: code, then one column per language.
+        ' A configurable board: the first line of each file holds its field codes, the shipped
+        ' MC400_Column.txt (Brd) their captions.
         Dim dir As String = BoardDir("MC400_0042")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         Directory.CreateDirectory(dir)
-        File.WriteAllLines(Path.Combine(dir, "Events.txt"), {"0" & vbTab & "512" & vbTab & "5", "17" & vbTab & Days(1).ToString() & vbTab & "230" & vbTab})
-        File.WriteAllLines(Path.Combine(dir, "An_Fast.txt"), {"0" & vbTab & "512" & vbTab & "6", "18" & vbTab & Days(2).ToString() & vbTab & "50" & vbTab})
+        File.WriteAllLines(Path.Combine(dir, "Events.txt"), {"0" & vbTab & "1" & vbTab & "10", Days(1).ToString() & vbTab & "17" & vbTab & "230 V" & vbTab})
+        File.WriteAllLines(Path.Combine(dir, "An_Fast.txt"), {"0" & vbTab & "1" & vbTab & "20", Days(2).ToString() & vbTab & "18" & vbTab & "50.0 Hz" & vbTab})
         File.WriteAllText(Path.Combine(dir, "Firmware.txt"), "400.3")
-        Dim columnFile As String = Path.Combine(TestEnv.DataFolder, "Brd", "MC400_Column.txt")
         Dim f As frmSavedData = OpenBoard("DST4601_T100")
-        File.WriteAllLines(columnFile, {"0" & vbTab & "ID" & vbTab & "ID", "512" & vbTab & "Data" & vbTab & "Date", "5" & vbTab & "Tensione" & vbTab & "Voltage", "6" & vbTab & "Frequenza" & vbTab & "Frequency"})
         Try
             Assert.Equal({"Tab_Events", "Tab_Analog_Fast", "Tab_Analog_Slow", "Tab_Analog_OnEvent"}, Run(Function() f.TCS.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray()))
             Assert.Equal(Days.Select(Function(d) Ts(d).ToString()), Cells(f.DataGrid_Events, 1))
@@ -121,15 +114,13 @@ Public Class SavedDataTests
 
             Run(Sub() f.ListBox_Boards.SelectedIndex = f.ListBox_Boards.Items.IndexOf("MC400_0042"))
             Assert.Equal({"Tab_Events", "Tab_Analog_Fast"}, Run(Function() f.TCS.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray()))
-            Assert.Equal({"ID", "Date", "Voltage"}, Run(Function() f.DataGrid_Events.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray()))
-            Assert.Equal({"17", Days(1).ToString(), "230"}, Enumerable.Range(0, 3).Select(Function(c) Cells(f.DataGrid_Events, c).Single()))
-            Assert.Equal({"ID", "Date", "Frequency"}, Run(Function() f.DataGrid_Analog_Fast.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray()))
-            Assert.Equal({"50"}, Cells(f.DataGrid_Analog_Fast, 2))
+            Assert.Equal({"Date time", "Progressive", "Generator voltage L1-L2"}, Run(Function() f.DataGrid_Events.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray()))
+            Assert.Equal({Days(1).ToString(), "17", "230 V"}, Enumerable.Range(0, 3).Select(Function(c) Cells(f.DataGrid_Events, c).Single()))
+            Assert.Equal({"Date time", "Progressive", "Generator frequency"}, Run(Function() f.DataGrid_Analog_Fast.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray()))
+            Assert.Equal({"50.0 Hz"}, Cells(f.DataGrid_Analog_Fast, 2))
             Assert.Equal({"400.3", "", ""}, Run(Function() {f.txtFirmware.Text, f.txtPlantName.Text, f.txtBoardNotes.Text}))
         Finally
             Close(f)
-            File.Delete(columnFile)
-            TestEnv.Prepare()
         End Try
     End Sub
 
