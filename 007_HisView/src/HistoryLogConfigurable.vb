@@ -1269,6 +1269,7 @@ Public Class HistoryLogConfigurable
                     ' Ripetiamo l'operazione fino ad un terminatore
                     ' di stringa.
                 Loop Until strLine Is Nothing
+                fileReader.Close()
 
 
             Catch ex As Exception
@@ -2479,6 +2480,7 @@ Public Class HistoryLogConfigurable
                         ' Ripetiamo l'operazione fino ad un terminatore
                         ' di stringa.
                     Loop Until strLine Is Nothing
+                    fileReader.Close()
 
                 Catch ex As Exception
                     ' Scriviamo il messaggio di errore da ritornare.

@@ -915,12 +915,9 @@ Partial Public Class frmMain
                         MessageToDisplay = MsgRetrieve("frmMain.ExecutedOk", "Executed successfully")
                         MsgBox(MessageToDisplay)
                         ' For configured boards, the slow-analog and on-event menu items are
-                        ' disabled to match the tabs that were not added. This method never
-                        ' enables them again for a later board that is not configured.
-                        If HistoryLogConfigurable.boardConfigured.Contains(IdentiBoard.strBoardName) Then
-                            ShowSlowAnalogToolStripMenuItem.Enabled = False
-                            ShowAnalofOnEventToolStripMenuItem.Enabled = False
-                        End If
+                        ' disabled to match the tabs that were not added; other boards have them.
+                        ShowSlowAnalogToolStripMenuItem.Enabled = Not HistoryLogConfigurable.boardConfigured.Contains(IdentiBoard.strBoardName)
+                        ShowAnalofOnEventToolStripMenuItem.Enabled = ShowSlowAnalogToolStripMenuItem.Enabled
                         ' Board memory is enabled only after a successful download. A failed
                         ' download leaves the item as it was.
                         BoardMemoryToolStripMenuItem.Enabled = True

@@ -15,7 +15,7 @@ End Class
 ''' codes come from the board, their decoding from the shipped MC400_*.txt files.
 ''' </summary>
 Public Class ConfigurableBoardTests
-    Implements IClassFixture(Of MC400StandIn)
+    Implements IClassFixture(Of MC400StandIn), IClassFixture(Of BoardStandIn)
 
     Private Const Serial As String = "0012AB34CD56"
 
@@ -67,6 +67,32 @@ Public Class ConfigurableBoardTests
             BoardTcpTests.Disconnect()
         End Try
         Assert.DoesNotContain("at HisView.", BoardTcpTests.NewLog(logBefore))
+        ' The board files are closed after use, so an update can replace them.
+        TestEnv.Prepare()
+    End Sub
+
+    ''' <summary>Connect to the stand-in on that port and download all its data.</summary>
+    Private Shared Sub DownloadAll(port As Integer)
+        BoardTcpTests.Connect(port)
+        Run(Sub() Main.RB_Dn_All.Checked = True)
+        Dim job As IAsyncResult = Start(AddressOf BoardTcpTests.ClickDownload)
+        Answer("OK")
+        Wait(job)
+    End Sub
+
+    <Fact>
+    Public Sub Download_OfAnotherBoardAfterTheMC400_GivesBoardMemoryItsOnEventTabBack()
+        BoardTcpTests.ShowMain()
+        Try
+            DownloadAll(MC400StandIn.Port)
+            Assert.False(Run(Function() Main.ShowAnalofOnEventToolStripMenuItem.Enabled))
+            BoardTcpTests.Disconnect()
+            DownloadAll(BoardStandIn.Port)
+            Run(Sub() Main.ShowAnalofOnEventToolStripMenuItem.PerformClick())
+            Assert.Equal("Tab_Analog_OnEvent", Run(Function() Main.TC1.SelectedTab.Name))
+        Finally
+            BoardTcpTests.Disconnect()
+        End Try
     End Sub
 
 End Class
