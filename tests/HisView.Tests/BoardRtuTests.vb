@@ -90,13 +90,7 @@ Public Class BoardRtuTests
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Dim logBefore As String = Connect("1")
         Try
-            Run(Sub() Main.RB_Dn_All.Checked = True)
-            Dim job As IAsyncResult = Start(Sub()
-                                                Main.btDownload.Select()
-                                                Main.btDownload.PerformClick()
-                                            End Sub)
-            Assert.Equal(Run(Function() Main.MsgRetrieve("frmMain.ExecutedOk", "Executed successfully")), Answer("OK", 300000))
-            Wait(job)
+            Assert.Equal(Run(Function() Main.MsgRetrieve("frmMain.ExecutedOk", "Executed successfully")), BoardTcpTests.Download(True, 300000))
             Assert.Equal({5, 3, 2, 2}, {"Events.txt", "An_Fast.txt", "An_Slow.txt", "An_OnEve.txt"}.Select(
                          Function(f) File.ReadAllLines(Path.Combine(folder, f)).Length).ToArray())
             Assert.Equal({5, 3, 2, 2}, Run(Function() {Main.DataGrid_Events.Rows.Count, Main.DataGrid_Analog_Fast.Rows.Count,

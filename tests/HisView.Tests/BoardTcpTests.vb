@@ -50,11 +50,20 @@ Public Class BoardTcpTests
         Run(Sub() Main.DisconnectToolStripMenuItem.PerformClick())
     End Sub
 
-    ''' <summary>Download Data as a click does it: the button takes the focus first.</summary>
-    Friend Shared Sub ClickDownload()
-        Main.btDownload.Select()
-        Main.btDownload.PerformClick()
-    End Sub
+    ''' <summary>
+    ''' All Data or Only New Data, then Download Data as a click does it (the button takes the focus
+    ''' first); returns the message that ends the download.
+    ''' </summary>
+    Friend Shared Function Download(allData As Boolean, Optional timeoutMs As Integer = 60000) As String
+        Run(Sub() If allData Then Main.RB_Dn_All.Checked = True Else Main.RB_Dn_Only_New.Checked = True)
+        Dim job As IAsyncResult = Start(Sub()
+                                            Main.btDownload.Select()
+                                            Main.btDownload.PerformClick()
+                                        End Sub)
+        Dim msg As String = Answer("OK", timeoutMs)
+        Wait(job)
+        Return msg
+    End Function
 
     Friend Shared Function ShowMain() As String
         TestEnv.Prepare()
@@ -94,10 +103,7 @@ Public Class BoardTcpTests
         Dim ok As String = Run(Function() Main.MsgRetrieve("frmMain.ExecutedOk", "Executed successfully"))
         Try
             Connect(BoardStandIn.Port)
-            Run(Sub() Main.RB_Dn_All.Checked = True)
-            Dim job As IAsyncResult = Start(AddressOf ClickDownload)
-            Assert.Equal(ok, Answer("OK"))
-            Wait(job)
+            Assert.Equal(ok, Download(True))
 
             Assert.Equal({5, 3, 2, 2}, files.Select(Function(f) File.ReadAllLines(Path.Combine(folder, f)).Length).ToArray())
             Assert.Equal("FW03-0040-V1.07", File.ReadAllText(Path.Combine(folder, "Firmware.txt")))
@@ -116,10 +122,7 @@ Public Class BoardTcpTests
             Assert.Equal({5, 3, 2, 2}, Run(Function() {Main.DataGrid_Events.Rows.Count, Main.DataGrid_Analog_Fast.Rows.Count,
                                                        Main.DataGrid_Analog_Slow.Rows.Count, Main.DataGrid_Analog_OnEvent.Rows.Count}))
 
-            Run(Sub() Main.RB_Dn_Only_New.Checked = True)
-            job = Start(AddressOf ClickDownload)
-            Assert.Equal(ok, Answer("OK"))
-            Wait(job)
+            Assert.Equal(ok, Download(False))
             Assert.Equal({5, 3, 2, 2}, files.Select(Function(f) File.ReadAllLines(Path.Combine(folder, f)).Length).ToArray())
             Assert.Equal("0", Run(Function() Main.txt_N_TotalRecords_New.Text))
             Run(Sub() Main.ShowSlowAnalogToolStripMenuItem.PerformClick())

@@ -33,10 +33,7 @@ Public Class ConfigurableBoardTests
         Try
             BoardTcpTests.Connect(MC400StandIn.Port)
             Assert.Equal({"MC400", Serial, "HARBOUR PUMPS"}, Run(Function() {Main.txtBoardType.Text, Main.txtIdCode.Text, Main.txtBoardPlantName.Text}))
-            Run(Sub() Main.RB_Dn_All.Checked = True)
-            Dim job As IAsyncResult = Start(AddressOf BoardTcpTests.ClickDownload)
-            Assert.Equal(ok, Answer("OK"))
-            Wait(job)
+            Assert.Equal(ok, BoardTcpTests.Download(True))
 
             ' Each file starts with the archive's field codes (the fast analog archive without its event code).
             Dim saved = Function() files.Select(Function(f) File.ReadAllLines(Path.Combine(folder, f))).ToArray()
@@ -57,10 +54,7 @@ Public Class ConfigurableBoardTests
                          Cells(Main.DataGrid_Analog_Slow, 0).Skip(1).Take(6))
             Assert.Equal({5, 3, 2}, Run(Function() {Main.DataGrid_Events.Rows.Count, Main.DataGrid_Analog_Fast.Rows.Count, Main.DataGrid_Analog_Slow.Rows.Count}))
 
-            Run(Sub() Main.RB_Dn_Only_New.Checked = True)
-            job = Start(AddressOf BoardTcpTests.ClickDownload)
-            Assert.Equal(ok, Answer("OK"))
-            Wait(job)
+            Assert.Equal(ok, BoardTcpTests.Download(False))
             Assert.Equal({6, 4, 3}, saved().Select(Function(l) l.Length))
             Assert.Equal({0, 0, 0}, Run(Function() {Main.DataGrid_Events.Rows.Count, Main.DataGrid_Analog_Fast.Rows.Count, Main.DataGrid_Analog_Slow.Rows.Count}))
         Finally
@@ -71,23 +65,16 @@ Public Class ConfigurableBoardTests
         TestEnv.Prepare()
     End Sub
 
-    ''' <summary>Connect to the stand-in on that port and download all its data.</summary>
-    Private Shared Sub DownloadAll(port As Integer)
-        BoardTcpTests.Connect(port)
-        Run(Sub() Main.RB_Dn_All.Checked = True)
-        Dim job As IAsyncResult = Start(AddressOf BoardTcpTests.ClickDownload)
-        Answer("OK")
-        Wait(job)
-    End Sub
-
     <Fact>
     Public Sub Download_OfAnotherBoardAfterTheMC400_GivesBoardMemoryItsOnEventTabBack()
         BoardTcpTests.ShowMain()
         Try
-            DownloadAll(MC400StandIn.Port)
+            BoardTcpTests.Connect(MC400StandIn.Port)
+            BoardTcpTests.Download(True)
             Assert.False(Run(Function() Main.ShowAnalofOnEventToolStripMenuItem.Enabled))
             BoardTcpTests.Disconnect()
-            DownloadAll(BoardStandIn.Port)
+            BoardTcpTests.Connect(BoardStandIn.Port)
+            BoardTcpTests.Download(True)
             Run(Sub() Main.ShowAnalofOnEventToolStripMenuItem.PerformClick())
             Assert.Equal("Tab_Analog_OnEvent", Run(Function() Main.TC1.SelectedTab.Name))
         Finally
