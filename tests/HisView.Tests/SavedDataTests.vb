@@ -62,6 +62,8 @@ Public Class SavedDataTests
 
     ''' <summary>Waits for the open or save file dialog, types the name and clicks Open / Save.</summary>
     Private Shared Sub AnswerFileDialog(fileName As String)
+        ' Mono's file dialog falls back to the desktop folder, which a fresh machine lacks.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim owner As Object = Nothing
         WaitUntil(Function()
                       For Each f As Form In Application.OpenForms
