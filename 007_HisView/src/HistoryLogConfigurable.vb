@@ -355,10 +355,11 @@ Public Class HistoryLogConfigurable
 
                     If EnMsgErr = EnumMessageErrors.R_ERROR_NONE Then
 
-                        ' The return value is ignored, but MB_Request_Plant_Name stores its Modbus
-                        ' result in EnMsgErr. A failed plant-name read therefore skips the
-                        ' pretrigger part, and this call returns False.
-                        MB_Request_Plant_Name(bp.boardName)
+                        ' The plant name is saved into this board's folder only here, not at
+                        ' connection. MB_Request_Plant_Name stores its Modbus result in EnMsgErr,
+                        ' so a failed plant-name read skips the pretrigger part, and this call
+                        ' returns False.
+                        If MB_Request_Plant_Name(bp.boardName) = EnumMessageErrors.R_ERROR_NONE Then frmMain.Save_Board_PlantName()
 
                     End If
 
@@ -2944,7 +2945,6 @@ Public Class HistoryLogConfigurable
                 ' register.
                 Plant_Name = Me.readText(PlantNameRecord, 0, Me.boardParameter(Me.PLANTQuantitytoRead))
                 frmMain.txtBoardPlantName.Text = Plant_Name
-                frmMain.Save_Board_PlantName()
             Else
 
                 LibErrorLogToDiskNet2.Log("Modbus_Request_Plant_Name - Error reading modbus registers. " & "EnMsgErr=<" & Me.EnMsgErr.ToString & ">.", False)

@@ -34,7 +34,7 @@ End Class
 Public Class BoardTcpTests
     Implements IClassFixture(Of BoardStandIn)
 
-    Private Const Serial As String = "00A1B2C3D4E5"
+    Friend Const Serial As String = "00A1B2C3D4E5"
 
     ''' <summary>Ethernet tab, 127.0.0.1 and the port, Communication / Connect.</summary>
     Friend Shared Sub Connect(port As Integer)

@@ -66,10 +66,14 @@ Public Class ConfigurableBoardTests
     End Sub
 
     <Fact>
-    Public Sub Download_OfAnotherBoardAfterTheMC400_GivesBoardMemoryItsOnEventTabBack()
+    Public Sub Download_OfAnotherBoardAfterTheMC400_GivesBoardMemoryItsOnEventTabBack_ConnectionSavesNoPlantName()
+        ' A fresh main window, as at the program's start: no board folder is set yet.
+        File.Delete("PlantName.txt")
+        Run(Sub() HisView.My.MyProject.Forms.frmMain = Nothing)
         BoardTcpTests.ShowMain()
         Try
             BoardTcpTests.Connect(MC400StandIn.Port)
+            Assert.False(File.Exists("PlantName.txt"))
             BoardTcpTests.Download(True)
             Assert.False(Run(Function() Main.ShowAnalofOnEventToolStripMenuItem.Enabled))
             BoardTcpTests.Disconnect()
@@ -77,6 +81,11 @@ Public Class ConfigurableBoardTests
             BoardTcpTests.Download(True)
             Run(Sub() Main.ShowAnalofOnEventToolStripMenuItem.PerformClick())
             Assert.Equal("Tab_Analog_OnEvent", Run(Function() Main.TC1.SelectedTab.Name))
+            ' Connecting the MC400 shows its plant name and leaves the DST4601's saved one alone.
+            BoardTcpTests.Disconnect()
+            BoardTcpTests.Connect(MC400StandIn.Port)
+            Assert.Equal("HARBOUR PUMPS", Run(Function() Main.txtBoardPlantName.Text))
+            Assert.Equal("NORTH PLANT 2", File.ReadAllText(Path.Combine(TestEnv.DataFolder, "Data", "DST4601_" & BoardTcpTests.Serial, "PlantName.txt")))
         Finally
             BoardTcpTests.Disconnect()
         End Try
