@@ -127,6 +127,7 @@ Partial Public Class frmSavedData
                 ' third tab for them.
                 bln_PreTrigger = False
                 TCS.Controls.Add(Tab_Analog_Slow)
+                Tab_Analog_Slow.Text = "Slow Analog"
                 ' MP250 has no OnEvent tab. Its AE_GM columns are shown in the Events grid
                 ' instead.
                 If Not x(0) = "MP250" Then

@@ -103,6 +103,7 @@ Public Class SavedDataTests
         Directory.CreateDirectory(dir)
         File.WriteAllLines(Path.Combine(dir, "Events.txt"), {"0" & vbTab & "1" & vbTab & "10", Days(1).ToString() & vbTab & "17" & vbTab & "230 V" & vbTab})
         File.WriteAllLines(Path.Combine(dir, "An_Fast.txt"), {"0" & vbTab & "1" & vbTab & "20", Days(2).ToString() & vbTab & "18" & vbTab & "50.0 Hz" & vbTab})
+        File.WriteAllLines(Path.Combine(dir, "Pretrigger.txt"), {"0" & vbTab & "1" & vbTab & "20"})
         File.WriteAllText(Path.Combine(dir, "Firmware.txt"), "400.3")
         Dim f As frmSavedData = OpenBoard("DST4601_T100")
         Try
@@ -115,12 +116,16 @@ Public Class SavedDataTests
             Assert.Equal({"4601.12", "North plant", ""}, Run(Function() {f.txtFirmware.Text, f.txtPlantName.Text, f.txtBoardNotes.Text}))
 
             Run(Sub() f.ListBox_Boards.SelectedIndex = f.ListBox_Boards.Items.IndexOf("MC400_0042"))
-            Assert.Equal({"Tab_Events", "Tab_Analog_Fast"}, Run(Function() f.TCS.TabPages.Cast(Of TabPage).Select(Function(t) t.Name).ToArray()))
+            Assert.Equal({"Tab_Events", "Tab_Analog_Fast", "Pretrigger"}, Run(Function() f.TCS.TabPages.Cast(Of TabPage).Select(Function(t) If(t.Name = "Tab_Analog_Slow", t.Text, t.Name)).ToArray()))
             Assert.Equal({"Date time", "Progressive", "Generator voltage L1-L2"}, Run(Function() f.DataGrid_Events.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray()))
             Assert.Equal({Days(1).ToString(), "17", "230 V"}, Enumerable.Range(0, 3).Select(Function(c) Cells(f.DataGrid_Events, c).Single()))
             Assert.Equal({"Date time", "Progressive", "Generator frequency"}, Run(Function() f.DataGrid_Analog_Fast.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray()))
             Assert.Equal({"50.0 Hz"}, Cells(f.DataGrid_Analog_Fast, 2))
             Assert.Equal({"400.3", "", ""}, Run(Function() {f.txtFirmware.Text, f.txtPlantName.Text, f.txtBoardNotes.Text}))
+
+            ' Back on the DST4601, the third tab holds its slow analogs again.
+            Run(Sub() f.ListBox_Boards.SelectedIndex = f.ListBox_Boards.Items.IndexOf("DST4601_T100"))
+            Assert.Equal("Slow Analog", Run(Function() f.TCS.TabPages(2).Text))
         Finally
             Close(f)
         End Try
