@@ -63,6 +63,24 @@ Public Class WebUpdateTests
     End Sub
 
     <Fact>
+    Public Sub CheckWebUpdates_SetupTheServerCannotSend_LeavesNoFileToInstall()
+        TestEnv.Prepare()
+        ShowMain()
+        Dim setupName As String = Application.ProductName & "_999_0_0.exe"
+        Dim served As String = Path.Combine(Path.GetTempPath(), "webupd_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(served, "Setup", setupName))
+        Dim server As Process = StartFtpServer(served)
+        Try
+            Assert.NotEqual("new version: click to install", CheckWebUpdates())
+            Assert.False(File.Exists(Path.Combine(TestEnv.DataFolder, "Download", setupName)))
+        Finally
+            server.Kill()
+            server.WaitForExit()
+            Directory.Delete(served, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CheckWebUpdates_ServerStopped_ShowsFtpConnectionError()
         TestEnv.Prepare()
         ShowMain()

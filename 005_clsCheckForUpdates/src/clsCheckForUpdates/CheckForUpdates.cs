@@ -226,6 +226,17 @@ namespace clsCheckForUpdates
 
                                             Task<bool> task_getFile = getFile(ftp_Client, subFolder.remoteFolder.Trim(), fileName, locInfo.temporaryFolder);
                                             task_getFile.Wait(); //-- Blocking call!!
+                                            if (!task_getFile.Result && File.Exists(fileNameSrc))
+                                            {
+                                                try
+                                                {
+                                                    File.Delete(fileNameSrc);
+                                                }
+                                                catch (Exception ex)
+                                                {
+                                                    Logger.LogException(ex);
+                                                }
+                                            }
                                             if (locUpdateThreadStopRequest)
                                                 break;
                                         }
@@ -527,7 +538,7 @@ namespace clsCheckForUpdates
 
             string extension = getMultiDottedExtension(filename);
             string baseName = getFileNameWithoutMultiDottedExtension(filename);
-            int pos = baseName.IndexOf('_');
+            int pos = baseName.IndexOf('_', baseName.Length - Path.GetFileName(baseName).Length);
             if (pos >= 0)
             {
                 baseName = baseName.Substring(0, pos);
