@@ -12,6 +12,7 @@ namespace clsCheckForUpdates
         private UpdateFileType locFileType;
         private string[] locFileExtensions;
         private bool locFactoryOnly;
+        private EnumCheckStatus locCheckStatus = EnumCheckStatus.undefined;
 
         public CheckForUpdatesFolder(string remoteFolder, string localFolder, UpdateFileType fileType, string[] fileExtensions, bool factoryOnly)
         {
@@ -83,7 +84,7 @@ namespace clsCheckForUpdates
                     Logger.LogError(ERR_OBJECT_CLOSED);
                     return EnumCheckStatus.undefined;
                 }
-                return En_CheckStatus;
+                return locCheckStatus;
             }
         }
 
