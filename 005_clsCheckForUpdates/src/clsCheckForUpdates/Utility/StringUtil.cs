@@ -82,9 +82,9 @@ namespace clsCheckForUpdates.Utility
                         item2 = item2.Substring(0, pos);
                     }
                 }
-                if (item2.Contains("/t"))
+                if (item2.Contains("\t"))
                 {
-                    pos = item2.IndexOf("/t");
+                    pos = item2.IndexOf("\t");
                     if (pos > 0)
                     {
                         item2 = item2.Substring(0, pos);
