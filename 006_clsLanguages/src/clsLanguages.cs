@@ -426,9 +426,10 @@ namespace clsLanguages
 
                 // The file is opened and closed on every miss, so each record reaches disk even if
                 // the program stops later.
-                StreamWriter foutput = File.AppendText(memoNotFoundFile);
+                StreamWriter foutput = null;
                 try
                 {
+                    foutput = File.AppendText(memoNotFoundFile);
                     foutput.WriteLine(strRec);
                 }
                 catch (Exception Err)
@@ -444,8 +445,11 @@ namespace clsLanguages
                 }
                 finally
                 {
-                    foutput.Flush();
-                    foutput.Close();
+                    if (foutput != null)
+                    {
+                        foutput.Flush();
+                        foutput.Close();
+                    }
                     foutput = null;
                 }
             }
