@@ -138,9 +138,9 @@ Partial Public Class frmMain
                             Case EnumLanguages.LANG_ENG
                                 iFieldIndex = 7
                             Case EnumLanguages.LANG_FRA
-                                iFieldIndex = 8
+                                iFieldIndex = FIELD_LANG_FRE
                             Case EnumLanguages.LANG_GER
-                                iFieldIndex = 9
+                                iFieldIndex = FIELD_LANG_GER
                             Case EnumLanguages.LANG_POR
                                 iFieldIndex = FIELD_LANG_POR
                             Case EnumLanguages.LANG_SPA

@@ -134,6 +134,20 @@ Public Class BoardTcpTests
     End Sub
 
     <Fact>
+    Public Sub Download_InFrench_ShowsTheFrenchEventTexts()
+        ShowMain()
+        Try
+            LanguageSettingsTests.ChooseLanguage(Function(f) f.Lang4_ToolStripMenuItem)
+            Connect(BoardStandIn.Port)
+            Download(True)
+            Assert.Equal("Demarrage moteur", Run(Function() Main.DataGrid_Events.Rows(1).Cells(5).Value))
+        Finally
+            Disconnect()
+            LanguageSettingsTests.ChooseLanguage(Function(f) f.Lang2_ToolStripMenuItem)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Connect_WhereNoBoardListens_ShowsTheConnectionError()
         Dim logBefore As String = ShowMain()
         Connect(BoardStandIn.Port + 9)

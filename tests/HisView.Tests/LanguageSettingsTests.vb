@@ -1,6 +1,6 @@
 Public Class LanguageSettingsTests
 
-    Private Shared Sub ChooseLanguage(item As Func(Of frmMain, ToolStripMenuItem))
+    Friend Shared Sub ChooseLanguage(item As Func(Of frmMain, ToolStripMenuItem))
         Dim job = Ui.Start(Sub() item(HisView.My.MyProject.Forms.frmMain).PerformClick())
         Ui.Answer("Yes")
         Ui.Wait(job)
