@@ -399,8 +399,8 @@ Public Class LibModbusTCP
 
         Try
             Dim lngTranIDTx, lngTranIDRx As Long
-            Dim intSlaveAddressTx, intSlaveAddressRx As Integer
-            Dim intFunctionCode As Integer
+            Dim intFunctionCodeTx, intFunctionCodeRx As Integer
+            Dim intExceptionCode As Integer
             '--- check transaction ID ---
             lngTranIDRx = strMessageRx(0)
             lngTranIDRx *= 256
@@ -415,37 +415,37 @@ Public Class LibModbusTCP
             If lngTranIDTx <> lngTranIDRx Then
                 CheckResponseData = EnumMessageErrors.R_ERROR_STRUCT
             End If
-            '--- slave address ---
-            intSlaveAddressTx = strMessageTx(7)
-            intSlaveAddressRx = strMessageRx(7)
+            '--- function code ---
+            intFunctionCodeTx = strMessageTx(7)
+            intFunctionCodeRx = strMessageRx(7)
 
             ' Bit 0x80 of the function code marks an exception reply. Its exception code is in
             ' byte 8.
-            If (intSlaveAddressRx And &H80) Then
-                '--- function code or error ----
-                intFunctionCode = strMessageRx(8)
+            If (intFunctionCodeRx And &H80) Then
+                '--- exception code ----
+                intExceptionCode = strMessageRx(8)
 
                 ' error code
-                Select Case intFunctionCode
-                    Case &H1
+                Select Case intExceptionCode
+                    Case EnumModbusExceptionCodes.EXCEPTION_ILLEGAL_FUNCTION
                         Return EnumMessageErrors.R_EXCEP_01_ILLEGAL_FUNCTION
-                    Case &H2
+                    Case EnumModbusExceptionCodes.EXCEPTION_ILLEGAL_DATA_ADDRESS
                         Return EnumMessageErrors.R_EXCEP_02_ILLEGAL_DATA_ADDRESS
-                    Case &H3
+                    Case EnumModbusExceptionCodes.EXCEPTION_ILLEGAL_DATA_VALUE
                         Return EnumMessageErrors.R_EXCEP_03_ILLEGAL_DATA_VALUE
-                    Case &H4
+                    Case EnumModbusExceptionCodes.EXCEPTION_SLAVE_DEVICE_FAILURE
                         Return EnumMessageErrors.R_EXCEP_04_SLAVE_DEVICE_FAILURE
-                    Case &H5
+                    Case EnumModbusExceptionCodes.EXCEPTION_ACKNOWLEDGE
                         Return EnumMessageErrors.R_EXCEP_05_ACKNOLEDGE
-                    Case &H6
+                    Case EnumModbusExceptionCodes.EXCEPTION_SLAVE_DEVICE_BUSY
                         Return EnumMessageErrors.R_EXCEP_06_SLAVE_DEVICE_BUSY
-                    Case &H7
+                    Case EnumModbusExceptionCodes.EXCEPTION_NEGATIVE_ACKNOWLEDGE
                         Return EnumMessageErrors.R_EXCEP_07_NEGATIVE_ACKNOLEDGE
-                    Case &H8
+                    Case EnumModbusExceptionCodes.EXCEPTION_MEMORY_PARITY_ERROR
                         Return EnumMessageErrors.R_EXCEP_08_MEMORY_PARITY_ERROR
-                    Case &HA
+                    Case EnumModbusExceptionCodes.EXCEPTION_GATEWAY_PATH_UNAVAILABLE
                         Return EnumMessageErrors.R_EXCEP_0A_GATEWAY_PATH_UNAV
-                    Case &HB
+                    Case EnumModbusExceptionCodes.EXCEPTION_GATEWAY_TARGET_DEVICE_FAIL
                         Return EnumMessageErrors.R_EXCEP_0B_GATEWAY_TARGET_FAIL
 
                     ' Code 09 and any code above 0B are reported as R_ERROR_STRUCT.
@@ -455,7 +455,7 @@ Public Class LibModbusTCP
 
             Else
                 ' A normal reply must carry the same function code as the request.
-                If intSlaveAddressTx <> intSlaveAddressRx Then
+                If intFunctionCodeTx <> intFunctionCodeRx Then
                     Return EnumMessageErrors.R_ERROR_STRUCT
                 Else
                     ' message ok
@@ -482,11 +482,10 @@ Public Class LibModbusTCP
     Public Function ReadInputRegisters(ByVal BusAddress As Short, ByVal FirstRegister As Integer, ByVal NumberOfRegisters As Short, ByRef ResultWord() As Integer) As EnumMessageErrors
         ReadInputRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadInputRegisters(BusAddress, FirstRegister, NumberOfRegisters)
-        Dim theTxMsg = strMessageTx
         Dim Ris As EnumMessageErrors
         ' Initial receive buffer. SendRequestModbusTCP replaces it with the received bytes.
         Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(theTxMsg, strMessageRx)
+        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
             ' A reply that passed the header checks but fails parsing is reported as
             ' R_ERROR_ELAB_RX, not as a communication error.
@@ -514,7 +513,7 @@ Public Class LibModbusTCP
 
         Dim ns As New StringBuilder(20000)
         ns.Append(Chr(BusAddress)) 'Modbus address
-        ns.Append(ChrW(4))         'Function number
+        ns.Append(ChrW(EnumModbusOpcodes.READ_INPUT_REGISTERS)) 'Function number
         ' FirstRegister is 1-based; the frame carries the 0-based address. For example,
         ' FirstRegister 300 is sent as 299, giving bytes 1 and 43.
         ns.Append(Chr((FirstRegister - 1) \ 256))  'Address first register high
@@ -582,10 +581,9 @@ Public Class LibModbusTCP
     Public Function ReadHoldingRegisters(ByVal BusAddress As Short, ByVal FirstRegister As Integer, ByVal NumberOfRegisters As Short, ByRef ResultWord() As Integer) As EnumMessageErrors
         ReadHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadHoldingRegisters(BusAddress, FirstRegister, NumberOfRegisters)
-        Dim theTxMsg = strMessageTx
         Dim Ris As EnumMessageErrors
         Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(theTxMsg, strMessageRx)
+        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
             If ElabReadHoldingRegisters(strMessageRx, ResultWord) Then
                 ReadHoldingRegisters = EnumMessageErrors.R_ERROR_NONE
@@ -610,7 +608,7 @@ Public Class LibModbusTCP
         Dim ris As String
         Dim ns As New StringBuilder(20000)
         ns.Append(Chr(BusAddress))       'Modbus address
-        ns.Append(ChrW(3))               'Function number
+        ns.Append(ChrW(EnumModbusOpcodes.READ_HOLDING_REGISTERS)) 'Function number
         ns.Append(Chr((FirstRegister - 1) \ 256))  'Address first register high
         ns.Append(Chr((FirstRegister - 1) Mod 256))      'Address first register low
         ns.Append(Chr(NumberOfRegisters \ 256))  'Number of registers high
@@ -671,10 +669,9 @@ Public Class LibModbusTCP
     Public Function PresetHoldingRegisters(ByVal BusAddress As Short, ByVal FirstRegister As Integer, ByVal NumberOfRegisters As Short, ByRef Words() As Integer) As EnumMessageErrors
         PresetHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakePresetHoldingRegisters(BusAddress, FirstRegister, NumberOfRegisters, Words)
-        Dim theTxMsg = strMessageTx
         Dim Ris As EnumMessageErrors
         Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(theTxMsg, strMessageRx)
+        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
             If ElabPresetHoldingRegisters(strMessageRx, strMessageTx) Then
                 PresetHoldingRegisters = EnumMessageErrors.R_ERROR_NONE
@@ -702,7 +699,7 @@ Public Class LibModbusTCP
         ' A single register is written with function 06; more than one uses function 16 with a
         ' byte count and a data block.
         If NumberOfRegisters = 1 Then
-            ris += ChrW(6)                   'Function number
+            ris += ChrW(EnumModbusOpcodes.PRESET_SINGLE_REGISTER) 'Function number
             ris += Chr((FirstRegister - 1) \ 256)  'Address first register high
             ris += Chr((FirstRegister - 1) Mod 256)      'Address first register low
             Dim W As Integer
@@ -712,7 +709,7 @@ Public Class LibModbusTCP
             ris += Chr(W \ 256)   'Number of registers high
             ris += Chr(W Mod 256)    'Number of registers low
         Else
-            ris += ChrW(16)                  'Function number
+            ris += ChrW(EnumModbusOpcodes.PRESET_MULTIPLE_REGISTERS) 'Function number
             ris += Chr((FirstRegister - 1) \ 256)  'Address first register high
             ris += Chr((FirstRegister - 1) Mod 256)      'Address first register low
             ris += Chr(NumberOfRegisters \ 256)   'Number of registers high
@@ -814,10 +811,9 @@ Public Class LibModbusTCP
     Public Function ReadAndWriteHoldingRegisters(ByVal BusAddress As Short, ByVal WriteFirstRegister As Integer, ByVal WriteNumberOfRegisters As Short, ByRef Write_Words() As Integer, ByVal ReadFirstRegister As Integer, ByVal ReadNumberOfRegisters As Short, ByRef Read_Words() As Integer) As EnumMessageErrors
         ReadAndWriteHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadAndWriteHoldingRegisters(BusAddress, WriteFirstRegister, WriteNumberOfRegisters, Write_Words, ReadFirstRegister, ReadNumberOfRegisters)
-        Dim theTxMsg = strMessageTx
         Dim Ris As EnumMessageErrors
         Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(theTxMsg, strMessageRx)
+        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
             If ElabReadAndWriteHoldingRegisters(strMessageRx, strMessageTx, Read_Words) Then
                 ReadAndWriteHoldingRegisters = EnumMessageErrors.R_ERROR_NONE
@@ -843,7 +839,7 @@ Public Class LibModbusTCP
     Public Function MakeReadAndWriteHoldingRegisters(ByVal BusAddress As Short, ByVal WriteFirstRegister As Integer, ByVal WriteNumberOfRegisters As Short, ByRef Write_Words() As Integer, ByVal ReadFirstRegister As Integer, ByVal ReadNumberOfRegisters As Short) As String
         Dim ris As String = ""
         ris += Chr(BusAddress)           'Modbus address
-        ris += ChrW(&H17)                'Function number
+        ris += ChrW(EnumModbusOpcodes.READ_AND_WRITE_REGISTER) 'Function number
 
         ' Function 0x17 carries the read address and quantity first, then the write address,
         ' quantity, byte count and values.
@@ -939,10 +935,9 @@ Public Class LibModbusTCP
     Public Function ReadDeviceID(ByVal BusAddress As Short, ByRef strResultID() As String) As EnumMessageErrors
         ReadDeviceID = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadDeviceID(BusAddress)
-        Dim theTxMsg = strMessageTx
         Dim Ris As EnumMessageErrors
         Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(theTxMsg, strMessageRx)
+        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
             If ElabReadDeviceID(strMessageRx, strResultID) Then
                 ReadDeviceID = EnumMessageErrors.R_ERROR_NONE
@@ -964,7 +959,7 @@ Public Class LibModbusTCP
         Dim ris As String
         Dim ns As New StringBuilder(20000)
         ns.Append(Chr(BusAddress)) 'Modbus address
-        ns.Append(ChrW(&H2B))      'Function number
+        ns.Append(ChrW(EnumModbusOpcodes.READ_DEVICE_ID)) 'Function number
         ' MEI type 0x0E with read code 01 asks for the basic identification objects, starting at
         ' object 0.
         ns.Append(ChrW(&HE))       'Subcode
@@ -1066,10 +1061,9 @@ Public Class LibModbusTCP
         Try
 
             Dim strMessageTx As String = MakeReportSlaveID(BusAddress)
-            Dim theTxMsg = strMessageTx
             Dim Ris As EnumMessageErrors
             Dim strMessageRx(300) As Byte
-            Ris = SendRequestModbusTCP(theTxMsg, strMessageRx)
+            Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
             If Ris = EnumMessageErrors.R_ERROR_NONE Then
                 If ElabReportSlaveID(strMessageRx, strResultID) Then
                     returNumb = EnumMessageErrors.R_ERROR_NONE
@@ -1098,7 +1092,7 @@ Public Class LibModbusTCP
         Dim ris As String
         Dim ns As New StringBuilder(20000)
         ns.Append(Chr(BusAddress))        'Modbus address
-        ns.Append(ChrW(&H11))             'Function number
+        ns.Append(ChrW(EnumModbusOpcodes.REPORT_SLAVE_ID)) 'Function number
         ris = ns.ToString()
         ris = Trailer(ris)
 

@@ -343,7 +343,7 @@ Public Class PrivenoModbusTCP
             ' fetch the packet length
             myByte = btMessageRx(4)
             PacketLength = CLng(myByte) * 256
-            myByte = CByte(btMessageRx(5))
+            myByte = btMessageRx(5)
             PacketLength = PacketLength + CLng(myByte)
 
             ' verify the whole packet is in the buffer
@@ -366,46 +366,46 @@ Public Class PrivenoModbusTCP
 
         Try
 
-            Dim iLrcRx As Integer
-            Dim iLrcTx As Integer
-            Dim calcMsg As Long
-            Dim tranID As Long
+            Dim iFuncCodeRx As Integer
+            Dim iFuncCodeTx As Integer
+            Dim tranIDTx As Long
+            Dim tranIDRx As Long
 
             ' verify sent and recieved data
-            tranID = CLng(strMessageRx(0)) * 256
-            tranID = tranID + CLng(strMessageRx(1))
-            calcMsg = CLng(strMessageTx(0)) * 256
-            calcMsg = calcMsg + CLng(strMessageTx(1))
+            tranIDRx = CLng(strMessageRx(0)) * 256
+            tranIDRx = tranIDRx + CLng(strMessageRx(1))
+            tranIDTx = CLng(strMessageTx(0)) * 256
+            tranIDTx = tranIDTx + CLng(strMessageTx(1))
             ' A transaction ID mismatch is not returned at once. It stays R_ERROR_STRUCT unless an
             ' exception reply below replaces it with its own mapped code.
-            If (calcMsg <> tranID) Then
+            If (tranIDTx <> tranIDRx) Then
                 CheckResponseData = EnumMessageErrors.R_ERROR_STRUCT
             End If
 
             ' verify function code
-            iLrcTx = CInt(strMessageTx(7))
-            iLrcRx = CInt(strMessageRx(7))
+            iFuncCodeTx = CInt(strMessageTx(7))
+            iFuncCodeRx = CInt(strMessageRx(7))
 
             ' A set high bit marks a Modbus exception reply, and byte 8 then holds the exception
             ' code. Under Option Strict Off the nonzero Integer counts as True.
-            If (iLrcRx And &H80) Then
+            If (iFuncCodeRx And &H80) Then
 
                 ' Standard codes: 1 illegal function, 2 illegal data address, 3 illegal data
                 ' value, 7 negative acknowledge. Any other code is reported as R_ERROR_STRUCT.
                 Select Case CInt(strMessageRx(8))
-                    Case 1
+                    Case EnumModbusExceptionCodes.EXCEPTION_ILLEGAL_FUNCTION
                         CheckResponseData = EnumMessageErrors.R_ERROR_STRUCT
-                    Case 2
+                    Case EnumModbusExceptionCodes.EXCEPTION_ILLEGAL_DATA_ADDRESS
                         CheckResponseData = EnumMessageErrors.R_ERROR_DATA_ADDRESS
-                    Case 3
+                    Case EnumModbusExceptionCodes.EXCEPTION_ILLEGAL_DATA_VALUE
                         CheckResponseData = EnumMessageErrors.R_ERROR_DATA_ACCESS
-                    Case 7
+                    Case EnumModbusExceptionCodes.EXCEPTION_NEGATIVE_ACKNOWLEDGE
                         CheckResponseData = EnumMessageErrors.R_ERROR_DATA_ACCESS
                     Case Else
                         CheckResponseData = EnumMessageErrors.R_ERROR_STRUCT
                 End Select
 
-            ElseIf (iLrcTx <> iLrcRx) Then
+            ElseIf (iFuncCodeTx <> iFuncCodeRx) Then
                 CheckResponseData = EnumMessageErrors.R_ERROR_STRUCT
             End If
 
@@ -445,7 +445,7 @@ Public Class PrivenoModbusTCP
         Dim MessageStructComplete As System.Text.StringBuilder = New System.Text.StringBuilder(20000)
 
         MessageStructComplete.Append(Chr(BusAddress))
-        MessageStructComplete.Append(Chr(4))
+        MessageStructComplete.Append(Chr(EnumModbusOpcodes.READ_INPUT_REGISTERS))
 
         ' FirstRegister is 1-based: register 1 goes on the wire as address 0, and 100 goes as 0,
         ' 99.
@@ -523,7 +523,7 @@ Public Class PrivenoModbusTCP
         Dim MessageStructComplete As System.Text.StringBuilder = New System.Text.StringBuilder(20000)
 
         MessageStructComplete.Append(Chr(BusAddress))
-        MessageStructComplete.Append(Chr(3))
+        MessageStructComplete.Append(Chr(EnumModbusOpcodes.READ_HOLDING_REGISTERS))
 
         MessageStructComplete.Append(Chr((FirstRegister - 1) \ 256))
         MessageStructComplete.Append(Chr((FirstRegister - 1) Mod 256))
@@ -596,7 +596,7 @@ Public Class PrivenoModbusTCP
         ' Any other count, including 0, uses function 16.
         If NumberOfRegisters = 1 Then
 
-            MakePresetHoldingRegisters += Chr(6)
+            MakePresetHoldingRegisters += Chr(EnumModbusOpcodes.PRESET_SINGLE_REGISTER)
 
             MakePresetHoldingRegisters += Chr((FirstRegister - 1) \ 256)
             MakePresetHoldingRegisters += Chr((FirstRegister - 1) Mod 256)
@@ -610,7 +610,7 @@ Public Class PrivenoModbusTCP
 
         Else
 
-            MakePresetHoldingRegisters += Chr(16)
+            MakePresetHoldingRegisters += Chr(EnumModbusOpcodes.PRESET_MULTIPLE_REGISTERS)
 
             MakePresetHoldingRegisters += Chr((FirstRegister - 1) \ 256)
             MakePresetHoldingRegisters += Chr((FirstRegister - 1) Mod 256)
@@ -703,7 +703,7 @@ Public Class PrivenoModbusTCP
         MakeReadAndWriteHoldingRegisters += Chr(BusAddress)
         ' Function 23 puts the read start and count before the write start, count, byte count and
         ' values, and the byte order below follows that layout.
-        MakeReadAndWriteHoldingRegisters += Chr(23)
+        MakeReadAndWriteHoldingRegisters += Chr(EnumModbusOpcodes.READ_AND_WRITE_REGISTER)
 
         MakeReadAndWriteHoldingRegisters += Chr((ReadFirstRegister - 1) \ 256)
         MakeReadAndWriteHoldingRegisters += Chr((ReadFirstRegister - 1) Mod 256)
@@ -822,7 +822,7 @@ Public Class PrivenoModbusTCP
         Dim MessageStructComplete As System.Text.StringBuilder = New System.Text.StringBuilder(20000)
 
         MessageStructComplete.Append(Chr(BusAddress))
-        MessageStructComplete.Append(Chr(43))
+        MessageStructComplete.Append(Chr(EnumModbusOpcodes.READ_DEVICE_ID))
 
         ' MEI type 14 with read code 1 asks for the basic identification objects, starting from
         ' object 0.
@@ -923,7 +923,7 @@ Public Class PrivenoModbusTCP
 
         MessageStructComplete.Append(Chr(BusAddress))
 
-        MessageStructComplete.Append(Chr(17))
+        MessageStructComplete.Append(Chr(EnumModbusOpcodes.REPORT_SLAVE_ID))
 
         MakeReportSlaveID = MessageStructComplete.ToString
         MakeReportSlaveID = Trailer(MakeReportSlaveID)
