@@ -238,7 +238,7 @@ Public Class HistoryLogConfigurable
                             If i > 0 Then
                                 logDefinitionStr = logDefinitionStr & vbTab
                             End If
-                            logDefinitionStr = logDefinitionStr & CType(bp.logStructure.logDefinition(i), Integer)
+                            logDefinitionStr = logDefinitionStr & bp.logStructure.logDefinition(i)
 
                         Next
                         strPoint = "11"
@@ -301,7 +301,7 @@ Public Class HistoryLogConfigurable
                                 If i > 0 Then
                                     logDefinitionStr = logDefinitionStr & vbTab
                                 End If
-                                logDefinitionStr = logDefinitionStr & CType(bp.logStructure.logDefinition(i), Integer)
+                                logDefinitionStr = logDefinitionStr & bp.logStructure.logDefinition(i)
                             End If
 
 
@@ -404,18 +404,18 @@ Public Class HistoryLogConfigurable
                                     ' from the board is kept.
                                     pretriggerConfigByte = bp.logStructure.FlagPretrigger
                                     ' Check if the pretrigger is enabled.
-                                    pretriggerConfigByte = pretriggerConfigByte And &H80
+                                    pretriggerConfigByte = pretriggerConfigByte And Struct_Logs.BIT_HIST_TRIGGER_USE_FL
                                     If (pretriggerConfigByte > 0) Then
                                         pretriggerConfigByte = bp.logStructure.FlagPretrigger
                                         ' Check if the pretrigger is active.
-                                        pretriggerConfigByte = pretriggerConfigByte And &H2
+                                        pretriggerConfigByte = pretriggerConfigByte And Struct_Logs.BIT_HIST_TRIGGER_END
                                         If (pretriggerConfigByte = 0) Then
-                                            ' MC0030 - Pretrigger Disabilitato.
+                                            ' Pretrigger Disabilitato.
                                             bp.logStructure.countRecord = 0
                                         End If
                                     End If
 
-                                    'Issue AB_AI_SS_014 - Pretrigger Riarmato, Salvati precedentemente.
+                                    'Pretrigger Riarmato, Salvati precedentemente.
                                     frmMain.txt_N_Pretrigger.Text = CStr(bp.logStructure.countRecord)
                                     frmMain.ProgressBarRecord.Maximum = bp.logStructure.countRecord
                                     frmMain.ProgressBarRecord.Value = 0
@@ -434,7 +434,7 @@ Public Class HistoryLogConfigurable
                                         If i > 0 Then
                                             logDefinitionStr = logDefinitionStr & vbTab
                                         End If
-                                        logDefinitionStr = logDefinitionStr & CType(bp.logStructure.logDefinition(i), Integer)
+                                        logDefinitionStr = logDefinitionStr & bp.logStructure.logDefinition(i)
 
                                     Next
                                     strPoint = "26"
@@ -555,10 +555,9 @@ Public Class HistoryLogConfigurable
         Dim archiveProgrNumberPrevious As UInt16
         Dim archiveProgrNumberFirst As UInt16
 
-        Const differenceRead = 1999
+        Const EVENT_BOARD_START_ERROR = 1999
 
         Dim identCrit As Integer
-        Dim identAdd As String = Nothing
 
         Dim logsCodeInfo As LogsCodeInformation
         Dim recCount As Integer = 0
@@ -590,9 +589,9 @@ Public Class HistoryLogConfigurable
                 ' A record holds sizeRecord bytes, i.e. sizeRecord / 2 registers, so the
                 ' configured quantity is capped there: sizeRecord 40 caps at 20 registers. CType
                 ' rounds half to even, so sizeRecord 1 gives 0 and an odd 41 gives 20.
-                If (quantitytoRead > (CType(bp.logStructure.sizeRecord, Double) / CType(2, Double))) Then
+                If (quantitytoRead > (bp.logStructure.sizeRecord / 2)) Then
                     quantitytoRead =
-                        CType((CType(bp.logStructure.sizeRecord, Double) / CType(2, Double)), Integer)
+                        CType((bp.logStructure.sizeRecord / 2), Integer)
                 End If
 
                 If quantitytoRead = 0 Then
@@ -610,7 +609,7 @@ Public Class HistoryLogConfigurable
 
                 ' Impostiamo un buffer di grandezza sufficiente a contenere
                 ' il pacchetto che andremo ad ottenere.
-                Dim Response() As Byte = New Byte(bp.logStructure.sizeRecord + bp.offSet + 2) {}
+                Dim Response() As Byte = New Byte(bp.logStructure.sizeRecord + bp.offSet + crcSize) {}
                 Dim try_idx As Integer = 0
                 ' Try_N iterations.
                 Do
@@ -688,8 +687,7 @@ Public Class HistoryLogConfigurable
 
                                         Select Case logsCodeInfo.codeID
                                             Case 0
-                                                identAdd = datetimeSTR(Response, index, i16RecordDataFormat)
-                                                str_result_exc = str_result_exc & identAdd & vbTab
+                                                str_result_exc = str_result_exc & datetimeSTR(Response, index, i16RecordDataFormat) & vbTab
                                             Case 1
                                                 flagValid = True
                                                 ' Only the first progressive field of each record is
@@ -811,7 +809,7 @@ Public Class HistoryLogConfigurable
                                                         identificativoTesto = ""
                                                         identificativoNum = ""
                                                         identificativoCampion = ""
-                                                    Case 1999
+                                                    Case EVENT_BOARD_START_ERROR
                                                         'AVVIO SCHEDA ERRORE
                                                         identificativoTesto = ""
                                                         identificativoNum = ""
@@ -849,7 +847,7 @@ Public Class HistoryLogConfigurable
                                                     Case Else
                                                         identificativoTesto = ""
                                                         identificativoNum = CStr(subSet)
-                                                        If Me.bp.eventDescription.ContainsKey(CType(subSet, Integer)) Then
+                                                        If Me.bp.eventDescription.ContainsKey(subSet) Then
                                                             identificativoCampion = bp.eventDescription(subSet)
                                                         End If
 
@@ -887,7 +885,7 @@ Public Class HistoryLogConfigurable
 
                                                 End If
 
-                                                If subSet <> differenceRead And eventCodeShown Then
+                                                If subSet <> EVENT_BOARD_START_ERROR And eventCodeShown Then
                                                     str_result_exc = str_result_exc & vbTab &
                                                                      identificativoCampion & vbTab
                                                 End If
@@ -901,14 +899,14 @@ Public Class HistoryLogConfigurable
                                                     ' because the buffer was reversed.
                                                     str_result_exc =
                                                         str_result_exc &
-                                                        convertBoardStatus_MC(CByte(Response(index)),
-                                                                              CByte(Response(index + 1)), i16RecordDataFormat) &
+                                                        convertBoardStatus_MC(Response(index),
+                                                                              Response(index + 1), i16RecordDataFormat) &
                                                         vbTab
                                                 Else
                                                     str_result_exc =
                                                         str_result_exc &
-                                                        convertBoardStatus(CByte(Response(index)),
-                                                                           CByte(Response(index + 1)), i16RecordDataFormat) &
+                                                        convertBoardStatus(Response(index),
+                                                                           Response(index + 1), i16RecordDataFormat) &
                                                         vbTab
                                                 End If
 
@@ -921,7 +919,7 @@ Public Class HistoryLogConfigurable
                                                 ' bit 6 (&H40) gives the direction. The format is
                                                 ' upper-cased here, unlike in convertNumber, which
                                                 ' compares it as written.
-                                                genRev = CByte(Response(index))
+                                                genRev = Response(index)
                                                 Dim format As String = logsCodeInfo.format.ToUpper
                                                 If format = "UC_00" Then
                                                     If genRev = 1 Then
@@ -956,7 +954,7 @@ Public Class HistoryLogConfigurable
                                                     If singleValue <= &H200 Then
                                                         ' Assegniamo la conversione del dato in un numero
                                                         ' con la virgola come valore double.
-                                                        dValue = CType(CType(singleValue, Double) / CType(logsCodeInfo.scale, Double), Double)
+                                                        dValue = singleValue / logsCodeInfo.scale
 
                                                         ' Rounding comes before the > 1 test, so 1.004 with
                                                         ' round 2 becomes 1.00 and is shown as "1.00 i".
@@ -1592,8 +1590,8 @@ Public Class HistoryLogConfigurable
         Try
 
             Dim WriteNumberOfRegisters As Integer = 2
-            Dim WriteFirstRegister(WriteNumberOfRegisters - 1) As Integer
-            Dim Response() As Integer = New Integer(bp.offSet + 44 + 2) {}
+            Dim writeRegisters(WriteNumberOfRegisters - 1) As Integer
+            Dim Response() As Integer = New Integer(bp.offSet + 44 + crcSize) {}
 
             ' Se l'allarme letto è stato configurato con testo configurabile,
             ' configuro la lettura della nuova descrizione "configurabile".
@@ -1673,8 +1671,8 @@ Public Class HistoryLogConfigurable
 
                     ' The write is carried out before the read in this request, so the registers
                     ' read belong to alarmIndex.
-                    WriteFirstRegister(0) = alarmIndex
-                    AlarmPageNameLen = (ReadNumberOfRegisters * 2) + bp.offSet + 2
+                    writeRegisters(0) = alarmIndex
+                    AlarmPageNameLen = (ReadNumberOfRegisters * 2) + bp.offSet + crcSize
 
                     ReDim Response(AlarmPageNameLen)
 
@@ -1682,12 +1680,12 @@ Public Class HistoryLogConfigurable
                     If frmMain.get_blnModbusRTU Then
 
                         EnMsgErr = frmMain.MB_RTU_ReadAndWriteHoldingRegisters(bp.deviceBusAddress, Me.boardParameter(Me.ALARMWriteStartingAddress), _
-                                                                       Me.boardParameter(Me.ALARMQuantitytoWrite), WriteFirstRegister, _
+                                                                       Me.boardParameter(Me.ALARMQuantitytoWrite), writeRegisters, _
                                                                        numOFRegisterFirstRegister, CType(ReadNumberOfRegisters, Short), Response)
                     Else
 
                         EnMsgErr = ModbusTcpSock.ReadAndWriteHoldingRegisters(bp.deviceBusAddress, Me.boardParameter(Me.ALARMWriteStartingAddress), _
-                                                                       Me.boardParameter(Me.ALARMQuantitytoWrite), WriteFirstRegister, _
+                                                                       Me.boardParameter(Me.ALARMQuantitytoWrite), writeRegisters, _
                                                                        numOFRegisterFirstRegister, CType(ReadNumberOfRegisters, Short), Response)
 
                     End If
@@ -1731,18 +1729,18 @@ Public Class HistoryLogConfigurable
                                 strBoardAlarmDescription = Me.readText(Response, startOffSet, Me.boardParameter(Me.ALARMQuantitytoRead))
                             Else
 
-                                WriteFirstRegister(0) = alarmIndex
+                                writeRegisters(0) = alarmIndex
                                 ReadNumberOfRegisters = Me.boardParameter(Me.ALARMQuantitytoRead)
-                                AlarmPageNameLen = (ReadNumberOfRegisters * 2) + bp.offSet + 2
+                                AlarmPageNameLen = (ReadNumberOfRegisters * 2) + bp.offSet + crcSize
                                 ReDim Response(AlarmPageNameLen)
 
                                 If frmMain.get_blnModbusRTU Then
                                     EnMsgErr = frmMain.MB_RTU_ReadAndWriteHoldingRegisters(bp.deviceBusAddress, Me.boardParameter(Me.ALARMWriteStartingAddress), _
-                                        Me.boardParameter(Me.ALARMQuantitytoWrite), WriteFirstRegister, Me.boardParameter(Me.ALARMReadStartingAddress), _
+                                        Me.boardParameter(Me.ALARMQuantitytoWrite), writeRegisters, Me.boardParameter(Me.ALARMReadStartingAddress), _
                                         Me.boardParameter(Me.ALARMQuantitytoRead), Response)
                                 Else
                                     EnMsgErr = ModbusTcpSock.ReadAndWriteHoldingRegisters(bp.deviceBusAddress, Me.boardParameter(Me.ALARMWriteStartingAddress), _
-                                        Me.boardParameter(Me.ALARMQuantitytoWrite), WriteFirstRegister, Me.boardParameter(Me.ALARMReadStartingAddress), _
+                                        Me.boardParameter(Me.ALARMQuantitytoWrite), writeRegisters, Me.boardParameter(Me.ALARMReadStartingAddress), _
                                         Me.boardParameter(Me.ALARMQuantitytoRead), Response)
                                 End If
 
@@ -1780,18 +1778,18 @@ Public Class HistoryLogConfigurable
                 If bp.alarmDescription.ContainsKey(alarmIndex) Then
                     strBoardAlarmDescription = bp.alarmDescription(alarmIndex)
                 Else
-                    WriteFirstRegister(0) = alarmIndex
+                    writeRegisters(0) = alarmIndex
                     ReadNumberOfRegisters = Me.boardParameter(Me.ALARMQuantitytoRead)
-                    AlarmPageNameLen = (ReadNumberOfRegisters * 2) + bp.offSet + 2
+                    AlarmPageNameLen = (ReadNumberOfRegisters * 2) + bp.offSet + crcSize
                     ReDim Response(AlarmPageNameLen)
 
                     If frmMain.get_blnModbusRTU Then
                         EnMsgErr = frmMain.MB_RTU_ReadAndWriteHoldingRegisters(bp.deviceBusAddress, Me.boardParameter(Me.ALARMWriteStartingAddress), _
-                                Me.boardParameter(Me.ALARMQuantitytoWrite), WriteFirstRegister, _
+                                Me.boardParameter(Me.ALARMQuantitytoWrite), writeRegisters, _
                                 Me.boardParameter(Me.ALARMReadStartingAddress), Me.boardParameter(Me.ALARMQuantitytoRead), Response)
                     Else
                         EnMsgErr = ModbusTcpSock.ReadAndWriteHoldingRegisters(bp.deviceBusAddress, Me.boardParameter(Me.ALARMWriteStartingAddress), _
-                                Me.boardParameter(Me.ALARMQuantitytoWrite), WriteFirstRegister, _
+                                Me.boardParameter(Me.ALARMQuantitytoWrite), writeRegisters, _
                                 Me.boardParameter(Me.ALARMReadStartingAddress), Me.boardParameter(Me.ALARMQuantitytoRead), Response)
 
                     End If
@@ -1903,7 +1901,7 @@ Public Class HistoryLogConfigurable
                     ' values are shown.
                     If valoreLetto < &H7FFF Then
                         Dim doubleValue As Double
-                        doubleValue = CType(CType(valoreLetto, Double) / CType(logDef.scale, Double), Double)
+                        doubleValue = valoreLetto / logDef.scale
                         doubleValue = Math.Round(doubleValue, logDef.round, MidpointRounding.ToEven)
 
                         ' No digit grouping and no parentheses; the decimal separator comes from
@@ -1921,7 +1919,7 @@ Public Class HistoryLogConfigurable
                     Dim valoreLetto As UInt16 = MyConverter_ToUInt16(response, responseIndex, i16RecordDataFormat)
                     If valoreLetto < &HFFFF Then
                         Dim doubleValue As Double
-                        doubleValue = CType(CType(valoreLetto, Double) / CType(logDef.scale, Double), Double)
+                        doubleValue = valoreLetto / logDef.scale
                         doubleValue = Math.Round(doubleValue, logDef.round, MidpointRounding.ToEven)
 
                         formatted = FormatNumber(doubleValue, logDef.round, TriState.UseDefault, TriState.False, TriState.False)
@@ -1939,7 +1937,7 @@ Public Class HistoryLogConfigurable
                     If valoreLetto < &H7FFFFFFF Then
 
                         Dim doubleValue As Double
-                        doubleValue = CType(CType(valoreLetto, Double) / CType(logDef.scale, Double), Double)
+                        doubleValue = valoreLetto / logDef.scale
                         doubleValue = Math.Round(doubleValue, logDef.round, MidpointRounding.ToEven)
 
                         formatted = FormatNumber(doubleValue, logDef.round, TriState.UseDefault, TriState.False, TriState.False)
@@ -1953,7 +1951,7 @@ Public Class HistoryLogConfigurable
                     Dim valoreLetto As UInt32 = MyConverter_ToUInt32(response, responseIndex, i16RecordDataFormat)
                     If valoreLetto < &HFFFFFFFFUI Then
                         Dim doubleValue As Double
-                        doubleValue = CType(CType(valoreLetto, Double) / CType(logDef.scale, Double), Double)
+                        doubleValue = valoreLetto / logDef.scale
                         doubleValue = Math.Round(doubleValue, logDef.round, MidpointRounding.ToEven)
 
                         formatted = FormatNumber(doubleValue, logDef.round, TriState.UseDefault, TriState.False, TriState.False)
@@ -1999,12 +1997,12 @@ Public Class HistoryLogConfigurable
                 byte2 = by_RecVal2
             End If
 
-            Dim idxGlobin As Integer
+            Dim statusCode As Integer
 
 
             ' BoardStatus
-            idxGlobin = byte1 And &H7
-            Select Case (idxGlobin)
+            statusCode = byte1 And &H7
+            Select Case (statusCode)
                 Case 0
                     result = frmMain.MsgRetrieve("frmMain.BoardStatus_0", "0-OFF")
                 Case 1
@@ -2016,13 +2014,13 @@ Public Class HistoryLogConfigurable
                 Case 4
                     result = frmMain.MsgRetrieve("frmMain.BoardStatus_4", "4-REMOTE START")
                 Case Else
-                    result = CStr(idxGlobin)
+                    result = CStr(statusCode)
             End Select
 
             ' EngineStatus
             result = result & vbTab
-            idxGlobin = CInt(byte1 >> 3) And &H7
-            Select Case (idxGlobin)
+            statusCode = (byte1 >> 3) And &H7
+            Select Case (statusCode)
                 Case 0
                     result = result & frmMain.MsgRetrieve("frmMain.EngineStatus_0", "0-Stopped")
                 Case 1
@@ -2042,8 +2040,8 @@ Public Class HistoryLogConfigurable
             ' GenStatus
             result = result & vbTab
             ' Values 2 and 3 both show as present.
-            idxGlobin = CInt(byte1 >> 6) And &H3
-            Select Case (idxGlobin)
+            statusCode = (byte1 >> 6) And &H3
+            Select Case (statusCode)
                 Case 0
                     result = result & frmMain.MsgRetrieve("frmMain.GenStatus_0", "0-Absent")
                 Case 1
@@ -2054,8 +2052,8 @@ Public Class HistoryLogConfigurable
 
             ' MainStatus
             result = result & vbTab
-            idxGlobin = byte2 And &H3
-            Select Case (idxGlobin)
+            statusCode = byte2 And &H3
+            Select Case (statusCode)
                 Case 0
                     result = result & frmMain.MsgRetrieve("frmMain.MainStatus_0", "0-Absent")
                 Case 1
@@ -2108,12 +2106,12 @@ Public Class HistoryLogConfigurable
                 byte2 = by_RecVal2
             End If
 
-            Dim idxGlobin As Integer
+            Dim statusCode As Integer
 
 
             ' BoardStatus
-            idxGlobin = byte1 And &H7
-            Select Case (idxGlobin)
+            statusCode = byte1 And &H7
+            Select Case (statusCode)
                 Case 0
                     result = frmMain.MsgRetrieve("frmMain.BoardStatus_0", "0-OFF")
                 Case 1
@@ -2125,7 +2123,7 @@ Public Class HistoryLogConfigurable
                 Case 4
                     result = frmMain.MsgRetrieve("frmMain.BoardStatus_4", "4-REMOTE START")
                 Case Else
-                    result = CStr(idxGlobin)
+                    result = CStr(statusCode)
             End Select
 
             ' LoadStatus
@@ -2138,8 +2136,8 @@ Public Class HistoryLogConfigurable
 
             ' MainStatus
             result = result & vbTab
-            idxGlobin = byte2 And &H3
-            Select Case (idxGlobin)
+            statusCode = byte2 And &H3
+            Select Case (statusCode)
                 Case 0
                     result = result & frmMain.MsgRetrieve("frmMain.MainStatus_0", "0-Absent")
                 Case 1
@@ -2457,10 +2455,10 @@ Public Class HistoryLogConfigurable
                                     Dim descString As String = strLineSplit(CType(frmMain.NumLang, Integer)).Trim
 
                                     If descString.Length > 3 Then
-                                        Dim chineseChar As String = descString.Substring(0, 3)
+                                        Dim numPrefix As String = descString.Substring(0, 3)
                                         ' A leading three-digit number and dash is removed:
                                         ' "012-Low fuel" becomes "Low fuel".
-                                        If IsNumeric(chineseChar) And descString.Substring(3, 1) = "-" Then
+                                        If IsNumeric(numPrefix) And descString.Substring(3, 1) = "-" Then
                                             If Not descString.Length < 4 Then
                                                 descString = descString.Substring(4)
                                             Else
@@ -2923,7 +2921,6 @@ Public Class HistoryLogConfigurable
 
             ' Estraiamo infine il device in un valore temporaneo e la richiesta
             ' del nome impianto.
-            Dim Plant_Name As String
             If frmMain.get_blnModbusRTU Then
                 EnMsgErr = frmMain.MB_RTU_ReadHoldingRegisters( _
                                     bp.deviceBusAddress, _
@@ -2943,8 +2940,7 @@ Public Class HistoryLogConfigurable
             If Me.EnMsgErr = EnumMessageErrors.R_ERROR_NONE Then
                 ' The name is read from register 0 up to PLANTQuantitytoRead, two characters per
                 ' register.
-                Plant_Name = Me.readText(PlantNameRecord, 0, Me.boardParameter(Me.PLANTQuantitytoRead))
-                frmMain.txtBoardPlantName.Text = Plant_Name
+                frmMain.txtBoardPlantName.Text = Me.readText(PlantNameRecord, 0, Me.boardParameter(Me.PLANTQuantitytoRead))
             Else
 
                 LibErrorLogToDiskNet2.Log("Modbus_Request_Plant_Name - Error reading modbus registers. " & "EnMsgErr=<" & Me.EnMsgErr.ToString & ">.", False)
