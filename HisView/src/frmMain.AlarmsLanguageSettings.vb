@@ -19,7 +19,7 @@ Partial Public Class frmMain
     Private Function Modbus_Request_Record(ByVal DeviceBusAddress As Int16, ByVal strPassword As String, _
                                             ByVal blnHoldingRegisters As Boolean, ByVal IndexRec As Integer, _
                                             ByVal ReadFirstRegister As Int16, ByVal ReadNumberOfRegisters As Int16, ByRef Read_Words() As Integer) As EnumMessageErrors
-        Dim Write_Words(FIELD_LANG_SPA - 1) As Integer
+        Dim Write_Words(10) As Integer
         Dim EnumMBErr As EnumMessageErrors
         ' This stays the result only when an exception is thrown. Otherwise the result of the last
         ' Modbus call is returned.
@@ -97,7 +97,7 @@ Partial Public Class frmMain
         ' first 3 are read.
         Dim Write_Words(300) As Integer
         Dim Read_Words(300) As Integer
-        Dim Strings(FIELD_LANG_SPA - 1) As String
+        Dim Strings(10) As String
         Modbus_Request_Alarm_Type = False
 
         Try
@@ -175,7 +175,7 @@ Partial Public Class frmMain
         Dim ModbusSlaveAddress As Int16
         Dim Write_Words(300) As Integer
         Dim Read_Words(300) As Integer
-        Dim Strings(FIELD_LANG_SPA - 1) As String
+        Dim Strings(10) As String
         Modbus_Request_Alarm_Des = False
 
         Try

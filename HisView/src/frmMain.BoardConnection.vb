@@ -33,8 +33,8 @@ Partial Public Class frmMain
         Dim byByte() As Integer
         Dim i32Word() As Int32
         Dim i16Word() As Short
-        ' FIELD_LANG_SPA - 1 is the upper bound, so this holds 11 strings, indexes 0 to 10.
-        Dim strVersion(FIELD_LANG_SPA - 1) As String
+        ' 10 is the upper bound, so this holds 11 strings, indexes 0 to 10.
+        Dim strVersion(10) As String
 
         blnResult = False
         Try

@@ -162,11 +162,11 @@ Partial Public Class frmMain
                 End If
 
                 ' Known history types get two one-word writes to register &H14, first
-                ' FIELD_LANG_POR and then FIELD_LANG_SPA. Other types skip both and carry on as if
+                ' 10 and then 11. Other types skip both and carry on as if
                 ' they had succeeded. A failure of the first write is reported as a connection
                 ' error, and nothing is downloaded.
                 If p_bIsKnown Then
-                    a_lngWords(0) = FIELD_LANG_POR
+                    a_lngWords(0) = 10
                     If blnModbusRTU Then
                         p_MsgErr = MB_RTU_WriteWithLogin(p_iSlaveID, p_strPassword, &H14, 1, _
                                                               a_lngWords)
@@ -185,7 +185,7 @@ Partial Public Class frmMain
                     If p_bIsKnown Then
 
                         '*** Change language
-                        a_lngWords(0) = FIELD_LANG_SPA
+                        a_lngWords(0) = 11
                         If blnModbusRTU Then
                             p_MsgErr = MB_RTU_WriteWithLogin(p_iSlaveID, p_strPassword, &H14, 1, _
                                                                   a_lngWords)
@@ -492,7 +492,7 @@ Partial Public Class frmMain
                                 '*** Set Progress ProgressBar
                                 ProgressBarRecord.Value = p_iRecordStep
                                 ProgressBarRecord.Refresh()
-                                Thread.Sleep(FIELD_LANG_POR)
+                                Thread.Sleep(10)
                             Next p_iIth
 
                             ' The save runs however the loop ended, so records queued before a
@@ -859,7 +859,7 @@ Partial Public Class frmMain
                                     p_iRecordStep = p_iRecordStep + 1
                                     ProgressBarRecord.Value = p_iRecordStep
                                     ProgressBarRecord.Refresh()
-                                    Thread.Sleep(FIELD_LANG_POR)
+                                    Thread.Sleep(10)
                                 Next p_iIth
 
                                 Debug_Insert_Point(System.Reflection.MethodBase.GetCurrentMethod().Name, "P_18")
@@ -1086,7 +1086,7 @@ Partial Public Class frmMain
                                     p_iRecordStep = p_iRecordStep + 1
                                     ProgressBarRecord.Value = p_iRecordStep
                                     ProgressBarRecord.Refresh()
-                                    Thread.Sleep(FIELD_LANG_POR)
+                                    Thread.Sleep(10)
                                 Next p_iIth
 
                                 Debug_Insert_Point(System.Reflection.MethodBase.GetCurrentMethod().Name, "P_20")

@@ -253,7 +253,7 @@ Partial Public Class frmMain
                             ' Lines of 10 characters or fewer, and lines starting with ";", are
                             ' skipped. The first field must be a numeric board code followed by a
                             ' comma.
-                            If ActLine <> "" And (ActLine.Length > FIELD_LANG_POR) Then
+                            If ActLine <> "" And (ActLine.Length > 10) Then
                                 If ActLine.Substring(0, 1) <> ";" Then
                                     k = ActLine.IndexOf(strSepvir)
                                     If k > 0 Then

@@ -274,11 +274,11 @@ Partial Public Class frmMain
         Dim RetVal As Boolean
         Try
             Dim inx As Integer
-            ' Offset 7 holds the number of objects in the reply. At most FIELD_LANG_POR values are
+            ' Offset 7 holds the number of objects in the reply. At most 10 values are
             ' kept.
             Dim iTot As Integer = MessageRx(7)
-            If iTot > FIELD_LANG_POR Then
-                iTot = FIELD_LANG_POR
+            If iTot > 10 Then
+                iTot = 10
             End If
             ' strResultID is ByRef, so this replaces the caller's array. Zero objects give an
             ' empty array.
@@ -604,7 +604,7 @@ Exit_Function:
                 ' This gives the slave time to start answering before the status is polled.
                 Thread.Sleep(50)
                 Do
-                    Thread.Sleep(FIELD_LANG_POR)
+                    Thread.Sleep(10)
                     ' The serial timer is a Windows Forms timer whose Tick runs on this UI thread,
                     ' so DoEvents is what lets it run and change ModbusRTU_Status; without it this
                     ' loop would never see the status leave R_STATUS_WORKING.
@@ -632,7 +632,7 @@ Exit_Function:
                     RetVal = EnumMessageErrors.R_ERROR_STRUCT
                     Exit Do
                 End If
-                Thread.Sleep(MAX_FILES_TO_DOWNLOAD)
+                Thread.Sleep(100)
             Loop While inxAttempts < 3
             StartTime = Now
         Catch ex As Exception
@@ -719,14 +719,14 @@ Exit_Function:
                                         Case EnumModbusOpcodes.PRESET_MULTIPLE_REGISTERS
                                             iCountOfBytes = 8
                                         Case EnumModbusOpcodes.MASK_WRITE_REGISTER
-                                            iCountOfBytes = FIELD_LANG_POR
+                                            iCountOfBytes = 10
                                         Case EnumModbusOpcodes.READ_DEVICE_ID
                                             ' The 10 is 8 header bytes up to the object count at
                                             ' offset 7, plus the 2-byte CRC. Until that many bytes
                                             ' are buffered the length stays 0 and the next tick
                                             ' tries again.
-                                            If iSerialRxCnt >= (inxStartMessage + FIELD_LANG_POR) Then
-                                                iCountOfBytes = FIELD_LANG_POR
+                                            If iSerialRxCnt >= (inxStartMessage + 10) Then
+                                                iCountOfBytes = 10
                                                 Dim iRemainingRowsToParse As Integer
                                                 iRemainingRowsToParse = bySerialRxMsg(inxStartMessage + 7)
                                                 ' Each object adds its id byte, its length byte and

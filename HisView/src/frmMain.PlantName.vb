@@ -110,7 +110,7 @@ Partial Public Class frmMain
                 ' Reads at most 12 registers (k from 0 to 11) and stops at the first register
                 ' equal to zero, so the name is never longer than 24 characters.
                 Do While iRsp(k) <> 0 _
-                    AndAlso k <= FIELD_LANG_SPA
+                    AndAlso k <= 11
 
                     highchar = Chr(iRsp(k) \ 256)
                     lowchar = Chr(iRsp(k) Mod 256)
