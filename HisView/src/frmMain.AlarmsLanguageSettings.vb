@@ -290,7 +290,7 @@ Partial Public Class frmMain
                 ' An empty text with number 0 falls back to English (2). With any other number,
                 ' the number itself is shown as the name.
                 If iNumLangToChange = 0 Then
-                    iNumLangToChange = 2
+                    iNumLangToChange = EnumLanguages.LANG_ENG
                     strLangText = "English"
                 Else
                     strLangText = iNumLangToChange.ToString
@@ -390,7 +390,7 @@ Partial Public Class frmMain
 
     Dim serialPort As New SerialPort()                              ' Serial Port object
     Public lang As New clsLanguages.clsLanguages                       ' Language
-    Dim bySerialRxMsg(300) As Byte                                  ' Serial receive buffer
+    Dim bySerialRxMsg(RXBUF_MAXBYTES) As Byte                                  ' Serial receive buffer
     Dim strFilesToDownload(100) As String
     Dim GridAnaValues(21) As Struct_ColInGrid                       ' Values in the Grid
     Dim historyLogConfigurableObj As New HistoryLogConfigurable     ' Obj to manage the History Log file
@@ -425,7 +425,7 @@ Partial Public Class frmMain
 
         ' English is set first, so a failure reading the stored setting still leaves a valid
         ' language.
-        NumLang = 2
+        NumLang = EnumLanguages.LANG_ENG
 
         ' Add any initialization after the InitializeComponent() call.
         Try
@@ -447,7 +447,7 @@ Partial Public Class frmMain
                 Case 7 : StripLang.Text = "ΕΛΛΗΝΙΚΑ"
                 ' A stored number outside 1 to 7 falls back to English.
                 Case Else
-                    NumLang = 2
+                    NumLang = EnumLanguages.LANG_ENG
                     StripLang.Text = "English"
             End Select
             ' *** language text ***

@@ -789,7 +789,7 @@ Partial Public Class frmMain
                 ' Raw 0x7FFE and 0x7FFF print "-". Other values are divided by 128, e.g. 384 gives
                 ' 3.
                 Case EnumConvType.SS_07_na
-                    If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= &H7FFF Then
+                    If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= SS_UNAV_2 Then
                         str_ConvVal = "-"
                     Else
                         dbl_val = CDbl(i32_ValToConv) / 128
@@ -826,7 +826,7 @@ Partial Public Class frmMain
                 ' The unavailable test runs on the raw word before sign extension, so only 0x7FFE
                 ' and 0x7FFF print "-". Example: raw 0xFFE0 (65504) becomes -32, which gives -2.
                 Case EnumConvType.SS_04_na
-                    If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= &H7FFF Then
+                    If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= SS_UNAV_2 Then
                         str_ConvVal = "-"
                     Else
                         dbl_val = CDbl(i32_ValToConv)
@@ -845,7 +845,7 @@ Partial Public Class frmMain
                 ' Same scaling as SS_04_na, but the whole range 0x7E00..0x7FFF prints "-".
                 ' Example: raw 0xFFF0 (65520) becomes -16, which gives -1.
                 Case EnumConvType.SS_04_na_temp
-                    If i32_ValToConv >= SS_UNAV_7E00_1 And i32_ValToConv <= &H7FFF Then
+                    If i32_ValToConv >= SS_UNAV_7E00_1 And i32_ValToConv <= SS_UNAV_7E00_2 Then
                         str_ConvVal = "-"
                     Else
                         dbl_val = CDbl(i32_ValToConv)
@@ -859,7 +859,7 @@ Partial Public Class frmMain
                 ' Signed with eight fraction bits: raw 0xFE00 (65024) becomes -512, which gives
                 ' -2.
                 Case EnumConvType.SS_08_na
-                    If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= &H7FFF Then
+                    If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= SS_UNAV_2 Then
                         str_ConvVal = "-"
                     Else
                         dbl_val = CDbl(i32_ValToConv)

@@ -342,7 +342,7 @@ Partial Public Class frmMain
                                                 i = 9
                                                 ' GridAnaValues must already hold at least 21
                                                 ' entries, because index 20 is written.
-                                                For iCol = 0 To 20
+                                                For iCol = 0 To N_FIELDS_IN_ANALOG_GRID - 1
 
                                                     ' Unlike the format and unit fields, type and offset
                                                     ' are not trimmed before IsNumeric. A non-numeric

@@ -108,10 +108,10 @@ Partial Public Class frmMain
                 ' The split stops at 12 parts, so index 11 keeps the rest of the line, commas
                 ' included. Rows with fewer than 12 fields are never matched, and iKeyIndex must
                 ' lie in 0..11.
-                str_buffer = strOneLine.Split(delimiter_chars, 12)
+                str_buffer = strOneLine.Split(delimiter_chars, N_FIELDS_FILE_EVENT_DES)
                 '                                0      1        2        3           4           5                     6 / 10
                 'strEvent & "," & iIndex & "," & strCode & "," & strType & "," & strEventManageable & "," & strDeviceDepend & "," &   strDescription_LANG_XX  & "," & strDescription_Eng  & "," & iLCD_function & "," & iLCD_ack_function & "," & bLCD_latched & "," & strBoardNotes
-                If str_buffer.Length >= 12 Then
+                If str_buffer.Length >= N_FIELDS_FILE_EVENT_DES Then
                     ' An empty or non-numeric key column counts as 0, so a search for iKeyValue 0
                     ' matches the first such row.
                     If str_buffer(iKeyIndex) <> "" And IsNumeric(str_buffer(iKeyIndex)) Then
@@ -122,21 +122,21 @@ Partial Public Class frmMain
                     If iKeyValue = iCalcKey Then
                         bFindLine = True
 
-                        strID_Eve = str_buffer(0).Trim()
-                        strValue = str_buffer(1).Trim()
+                        strID_Eve = str_buffer(KEY_EVENT_ID).Trim()
+                        strValue = str_buffer(KEY_ALARM_INDEX).Trim()
                         If IsNumeric(strValue) Then
                             ' A value outside -32768..32767 overflows CShort; the outer handler
                             ' logs it and the description comes back empty.
                             iAlarmIndex = CShort(strValue)
                         End If
-                        strAlarmCode = str_buffer(2).Trim()
+                        strAlarmCode = str_buffer(KEY_ALARM_CODE).Trim()
                         strAlarmType = str_buffer(3).Trim()
-                        strEnglishDescription = str_buffer(7).Trim()
+                        strEnglishDescription = str_buffer(FIELD_LANG_ENG).Trim()
                         Select Case IdLanguage
                             Case EnumLanguages.LANG_IT
-                                iFieldIndex = 6
+                                iFieldIndex = FIELD_LANG_ITA
                             Case EnumLanguages.LANG_ENG
-                                iFieldIndex = 7
+                                iFieldIndex = FIELD_LANG_ENG
                             Case EnumLanguages.LANG_FRA
                                 iFieldIndex = FIELD_LANG_FRE
                             Case EnumLanguages.LANG_GER
@@ -146,15 +146,15 @@ Partial Public Class frmMain
                             Case EnumLanguages.LANG_SPA
                                 iFieldIndex = FIELD_LANG_SPA
                             Case EnumLanguages.LANG_CHI
-                                iFieldIndex = 12
+                                iFieldIndex = FIELD_LANG_GRE
                             Case Else
-                                iFieldIndex = 7
+                                iFieldIndex = FIELD_LANG_ENG
                         End Select
 
                         ' The split never yields an index 12, so a language mapped to 12 falls
                         ' back to the English column 7.
-                        If iFieldIndex >= 12 Then
-                            iFieldIndex = 7
+                        If iFieldIndex >= N_FIELDS_FILE_EVENT_DES Then
+                            iFieldIndex = FIELD_LANG_ENG
                         End If
                         strLang = str_buffer(iFieldIndex).Trim()
 
@@ -298,7 +298,7 @@ exit_function:
                         lngStrappo = p_lngWords(GridAnaValues(iCol).iSpiazReg)
                         ' Only 32766 and 32767 print "-". Every other value is divided by 128 as
                         ' it stands: 256 gives 2.
-                        If lngStrappo >= SS_UNAV_1 And lngStrappo <= 32767 Then
+                        If lngStrappo >= SS_UNAV_1 And lngStrappo <= SS_UNAV_2 Then
                             strValue = "-"
                         Else
                             dblStrappo = lngStrappo / 128
@@ -340,7 +340,7 @@ exit_function:
                         lngStrappo = p_lngWords(GridAnaValues(iCol).iSpiazReg)
                         ' 32766 and 32767 print "-". Other values are signed sixteenths, so 65520
                         ' gives -1.
-                        If lngStrappo >= SS_UNAV_1 And lngStrappo <= 32767 Then
+                        If lngStrappo >= SS_UNAV_1 And lngStrappo <= SS_UNAV_2 Then
                             strValue = "-"
                         Else
                             dblStrappo = CDbl(lngStrappo)
@@ -358,7 +358,7 @@ exit_function:
                     Case EnumDeviceParType.DT_SHORT_S_4
                         lngStrappo = p_lngWords(GridAnaValues(iCol).iSpiazReg)
                         ' Here the whole band 32256..32767 prints "-"; 65520 still gives -1.
-                        If lngStrappo >= SS_UNAV_7E00_1 And lngStrappo <= 32767 Then
+                        If lngStrappo >= SS_UNAV_7E00_1 And lngStrappo <= SS_UNAV_7E00_2 Then
                             strValue = "-"
                         Else
                             dblStrappo = CDbl(lngStrappo)
@@ -371,7 +371,7 @@ exit_function:
                         lngStrappo = p_lngWords(GridAnaValues(iCol).iSpiazReg)
                         ' 32766 and 32767 print "-". Other values are signed with eight fraction
                         ' bits, so 65280 gives -1.
-                        If lngStrappo >= SS_UNAV_1 And lngStrappo <= 32767 Then
+                        If lngStrappo >= SS_UNAV_1 And lngStrappo <= SS_UNAV_2 Then
                             strValue = "-"
                         Else
                             dblStrappo = CDbl(lngStrappo)
@@ -733,7 +733,7 @@ next_iCol:
             ' reports R_ERROR_TIMEOUT.
             MB_RTU_PresetHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
             Dim strMessageTx As String = MB_RTU_MakePresetHoldingRegisters(BusAddress, FirstRegister, NumberOfRegisters, Words)
-            Dim MessageRx(300) As Byte ' Messaggio di risposta
+            Dim MessageRx(RXBUF_MAXBYTES) As Byte ' Messaggio di risposta
 
             MessInput = MB_RTU_SendRequestModbus(strMessageTx, MessageRx)
 

@@ -529,12 +529,12 @@ Partial Public Class frmMain
                         ' letter is then cleared. Exact multiples such as 3000 leave slave 0, so
                         ' no lookup runs and the description stays empty.
                         If lngSlaveReg > 0 Then
-                            StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, 2, lngSlaveReg,
+                            StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_ALARM_CODE, lngSlaveReg,
                                                             NumLang, StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
                                                             strEventClass, StrAlDescriptionSpa, intStopPol)
                         Else
                             If strAlarmClass = "E" Then
-                                StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, 0, lngReg, NumLang,
+                                StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, lngReg, NumLang,
                                                                 StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
                                                                 strEventClass, StrAlDescriptionSpa, intStopPol)
                                 strAlarmClass = String.Empty
@@ -632,14 +632,14 @@ Partial Public Class frmMain
                 ' DST4601 alarm list.
                 If usEvent < 200 Then
                     lngAlarmCode = 0
-                    StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, 0, usEvent, NumLang,
+                    StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, usEvent, NumLang,
                                                         StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
                                                         strEventClass, StrAlDescriptionSpa, intStopPol)
                     strAlarmClass = String.Empty
                 Else
                     lngAlarmCode = usEvent - 200
                     lngAlarmCode = lngAlarmCode + 11000
-                    StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, 0, lngAlarmCode, NumLang,
+                    StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, lngAlarmCode, NumLang,
                                                         StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
                                                         strEventClass, StrAlDescriptionSpa, intStopPol)
                     strAlarmClass = strEventClass
@@ -680,12 +680,12 @@ Partial Public Class frmMain
                 ' Only a nonzero slave part is looked up with 2. E-class events use the full event
                 ' number with 0, and other classes get no description.
                 If lngAlarmCode > 0 Then
-                    StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, 2, lngAlarmCode, NumLang,
+                    StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_ALARM_CODE, lngAlarmCode, NumLang,
                                                         StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
                                                         strEventClass, StrAlDescriptionSpa, intStopPol)
                 Else
                     If strAlarmClass = "E" Then
-                        StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, 0, usEvent, NumLang,
+                        StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, usEvent, NumLang,
                                                         StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
                                                         strEventClass, StrAlDescriptionSpa, intStopPol)
                         strAlarmClass = String.Empty
