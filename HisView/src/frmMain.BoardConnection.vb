@@ -70,7 +70,7 @@ Partial Public Class frmMain
             i32FirmwareLevel = 0
             Dim strBoardFirmware As String = String.Empty
 
-            Dim strError As String
+            Dim strSlaveID As String
             Dim strMsg As String
             strMsg = MsgRetrieve("frmMain.OpenConnection", "Open connection ...")
             lblMessage.Text = strMsg
@@ -124,15 +124,15 @@ Partial Public Class frmMain
                 If enMsg_Error <> EnumMessageErrors.R_ERROR_NO_RESPONSE_DEVICE _
                     And enMsg_Error <> EnumMessageErrors.R_ERROR_TCP_CONNECTION _
                     And enMsg_Error <> EnumMessageErrors.R_ERROR_TIMEOUT Then
-                    strError = String.Empty
+                    strSlaveID = String.Empty
                     If blnModbusRTU = True Then
-                        enMsg_Error = MB_RTU_ReportSlaveID(i16MBSlaveAddr, strError)
+                        enMsg_Error = MB_RTU_ReportSlaveID(i16MBSlaveAddr, strSlaveID)
                     Else
-                        enMsg_Error = PublicModbusTcpSock.ReportSlaveID(i16MBSlaveAddr, strError)
+                        enMsg_Error = PublicModbusTcpSock.ReportSlaveID(i16MBSlaveAddr, strSlaveID)
                     End If
                     If enMsg_Error = EnumMessageErrors.R_ERROR_NONE Then
-                        txtBoardCode.Text = strError
-                        strBoardFirmwareCode = strError
+                        txtBoardCode.Text = strSlaveID
+                        strBoardFirmwareCode = strSlaveID
                         blnResult = True
                     End If
                 End If
@@ -155,9 +155,9 @@ Partial Public Class frmMain
             End If
 
             Dim strBoardType As String
-            Dim strBoardFound As String
+            Dim strBoardImg As String
             strBoardType = String.Empty
-            strBoardFound = String.Empty
+            strBoardImg = String.Empty
             Dim strIdeCode As String
             strIdeCode = String.Empty
 
@@ -179,13 +179,13 @@ Partial Public Class frmMain
                     ' with the introduction of version hrs650 and chrs650 need to specify explicitly the board type discovered in firmware version
                     Dim intFima As Integer
                     intFima = CShort(strFima)
-                    Identification_Board(intFima, strBoardType, strBoardFound)
+                    Identification_Board(intFima, strBoardType, strBoardImg)
 
                     ' * * * Immagine della scheda
                     Dim blnFound As Boolean
 
                     blnFound = False
-                    If strBoardFound <> String.Empty Then
+                    If strBoardImg <> String.Empty Then
                         Dim strImageFolder As String
                         strImageFolder = String.Empty
 
@@ -208,7 +208,7 @@ Partial Public Class frmMain
                                 Directory.CreateDirectory(strImageFolder)
                             Else
                                 'Estrae l'immagine della scheda
-                                strImageFile = Path.Combine(strImageFolder, strBoardFound)
+                                strImageFile = Path.Combine(strImageFolder, strBoardImg)
 
                                 If File.Exists(strImageFile) Then
                                     blnFound = True
@@ -220,13 +220,13 @@ Partial Public Class frmMain
                             End If
 
                         Catch ex As Exception
-                            LibErrorLogToDiskNet2.Log(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name & " - Loading Board Image from file [" & strBoardFound & "]. Path [" & strImageFolder & "]", True, "")
+                            LibErrorLogToDiskNet2.Log(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name & " - Loading Board Image from file [" & strBoardImg & "]. Path [" & strImageFolder & "]", True, "")
                         End Try
 
                         If Not blnFound Then
                             Try
                                 ' Use embedded resource in exe file to avoid failure with image deleted
-                                strImageFile = "HisView." & strBoardFound
+                                strImageFile = "HisView." & strBoardImg
                                 ' Embedded resource names carry the "HisView." prefix. If neither
                                 ' source has the image, the error is logged and the picture stays
                                 ' blank.
@@ -234,7 +234,7 @@ Partial Public Class frmMain
                                 Me.PicBoard.Image = bm
                                 Me.PicBoard.Refresh()
                             Catch ex As Exception
-                                LibErrorLogToDiskNet2.Log(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name & " - Loading Board Image [" & strBoardFound & "].", True, "")
+                                LibErrorLogToDiskNet2.Log(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name & " - Loading Board Image [" & strBoardImg & "].", True, "")
                             End Try
                         End If
                     End If

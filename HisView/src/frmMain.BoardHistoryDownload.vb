@@ -41,7 +41,7 @@ Partial Public Class frmMain
             Dim p_iCount_Dup_Event As Integer
             Dim isFirstDupRecord As Boolean
             Dim p_iRowData As Integer
-            Dim p_iNumLevel As Integer
+            Dim p_iNumFields As Integer
             Const strSeparator As String = vbTab
             Dim sSplitChar As Char() = strSeparator.ToCharArray()
             Dim sSplitString() As String = Nothing
@@ -53,10 +53,10 @@ Partial Public Class frmMain
             Dim p_lngTimestamp As Long
             Dim p_blnDup_ev_happened As Boolean
             Dim cntr As Integer
-            Dim strStation As String
+            Dim strRecTimestamp As String
             Dim strDevice As String
             Dim stringToSave As String
-            Dim lngStation As Long
+            Dim lngRecTimestamp As Long
             Dim shtDevice As Integer
 
             Dim p_bIsKnown As Boolean
@@ -335,7 +335,7 @@ Partial Public Class frmMain
                         DataGrid_Events.Rows.Clear()
                         DataGrid_Events.Visible = False
 
-                        p_iNumLevel = DataGrid_Events.ColumnCount ' counts the number of field included in teh table of events
+                        p_iNumFields = DataGrid_Events.ColumnCount ' counts the number of field included in teh table of events
                         p_iRowData = 0
 
                         iCount_DL_Record = 0
@@ -390,16 +390,16 @@ Partial Public Class frmMain
                                     stringToSave = ComposeEventString(a_lngWords_Prev)
 
                                     '*** Split the record
-                                    sSplitString = stringToSave.Split(sSplitChar, p_iNumLevel)
+                                    sSplitString = stringToSave.Split(sSplitChar, p_iNumFields)
 
                                     '*** Test if Timestamp is numeric before open historical file.
-                                    strStation = sSplitString(0)
+                                    strRecTimestamp = sSplitString(0)
                                     ' A record whose first field is not numeric is dropped
                                     ' entirely: it is not saved, shown or counted, but the
                                     ' progress bar still advances.
-                                    If IsNumeric(strStation) Then
+                                    If IsNumeric(strRecTimestamp) Then
 
-                                        lngStation = CType(strStation, Long)
+                                        lngRecTimestamp = CType(strRecTimestamp, Long)
                                         '*** look for Station Code
                                         strDevice = sSplitString(2)
                                         ' When the device field is not numeric, shtDevice keeps
@@ -413,8 +413,8 @@ Partial Public Class frmMain
                                         ' (once one has been kept), or equal to it with the same
                                         ' device code. Skipped records are not saved, not shown
                                         ' and not counted as downloaded.
-                                        If (lngLast_N_Event_Stored > 0 And lngStation > lngLast_N_Event_Stored) Or _
-                                            (lngStation = lngLast_N_Event_Stored And iLastEventStoredDevice = shtDevice) Then
+                                        If (lngLast_N_Event_Stored > 0 And lngRecTimestamp > lngLast_N_Event_Stored) Or _
+                                            (lngRecTimestamp = lngLast_N_Event_Stored And iLastEventStoredDevice = shtDevice) Then
                                             ' This condition test the timestamp bewteen the actual record and the first record of the file. If actual is less than first record timestamp, the recordis not saved on the local file and not more analyzed
                                             p_iCount_Dup_Event = p_iCount_Dup_Event + 1
                                             If byFlagDiagLev > 0 Then
@@ -427,13 +427,13 @@ Partial Public Class frmMain
                                             ' local file are queued for saving. Example: if 1000
                                             ' is the file's last timestamp, a record stamped 1005
                                             ' is queued and one stamped 998 is not.
-                                            If lngStation > p_lngTimestamp Then
+                                            If lngRecTimestamp > p_lngTimestamp Then
                                                 '*** This condition verifies the timestamp bewteen the actual record and the last record of the file. If actual is greater than last record timestamp, the record is saved on the local file.
                                                 strEventStoredRecords(p_iRowData) = stringToSave
                                                 p_iRowData = p_iRowData + 1
                                                 Me.txt_N_Event_New.Text = p_iRowData.ToString
 
-                                                lngLast_N_Event_Stored = lngStation
+                                                lngLast_N_Event_Stored = lngRecTimestamp
                                                 iLastEventStoredDevice = shtDevice
                                             Else
                                                 ' With "only new" selected, the first record that is
@@ -452,25 +452,25 @@ Partial Public Class frmMain
                                             '
                                             ' This string will be shown in the DataGrid
                                             '
-                                            ReDim sSplitString1(p_iNumLevel) ' allows to create a new array containing all the field of the event - in this way the new array could be inserted as a line in the GUI - the array has the dimension plus 1 bexcause we are going to add the ID field that cantains the record index
+                                            ReDim sSplitString1(p_iNumFields) ' allows to create a new array containing all the field of the event - in this way the new array could be inserted as a line in the GUI - the array has the dimension plus 1 bexcause we are going to add the ID field that cantains the record index
                                             Try
                                                 ' Position 0 of the grid row holds the board record
                                                 ' index, and field k of the record goes to position
                                                 ' k + 1.
                                                 sSplitString1(0) = p_iIth.ToString ' This is the ID of the reccord
-                                                ' The split returns at most p_iNumLevel parts, with
+                                                ' The split returns at most p_iNumFields parts, with
                                                 ' the last part holding any remaining tabs. A record
                                                 ' with fewer fields than columns fails here; the
                                                 ' error is logged and the row is still inserted with
                                                 ' the fields filled so far.
-                                                For cntr = 0 To p_iNumLevel - 1
+                                                For cntr = 0 To p_iNumFields - 1
                                                     sSplitString1(cntr + 1) = sSplitString(cntr)
                                                 Next
                                             Catch ex As Exception
                                                 Call LibErrorLogToDiskNet2.Log(ex.Message & "- " & _
                                                         "Modbus_Download_Board_History" & " - " & _
                                                         "split (i32App=" & cntr.ToString & ", " & _
-                                                        "NumFields=" & p_iNumLevel.ToString & ")", _
+                                                        "NumFields=" & p_iNumFields.ToString & ")", _
                                                     True, "")
                                             End Try
                                             ' Each row goes to the top, so after the loop the
@@ -575,7 +575,7 @@ Partial Public Class frmMain
                             DataGrid_Analog_Fast.Rows.Clear()
                             DataGrid_Analog_Fast.Visible = False
 
-                            p_iNumLevel = DataGrid_Analog_Fast.ColumnCount
+                            p_iNumFields = DataGrid_Analog_Fast.ColumnCount
                             p_iRowData = 0
 
                             iCount_DL_Record = 0
@@ -623,19 +623,19 @@ Partial Public Class frmMain
                                         stringToSave = ComposeAnalogString(a_lngWords_Prev)
 
                                         '*** Split the record
-                                        sSplitString = stringToSave.Split(sSplitChar, p_iNumLevel)
+                                        sSplitString = stringToSave.Split(sSplitChar, p_iNumFields)
 
                                         'Get the timestamp
-                                        strStation = sSplitString(0)
+                                        strRecTimestamp = sSplitString(0)
 
-                                        If IsNumeric(strStation) Then
+                                        If IsNumeric(strRecTimestamp) Then
 
-                                            lngStation = CType(strStation, Long)
+                                            lngRecTimestamp = CType(strRecTimestamp, Long)
 
                                             ' Same rule as for events, but on the timestamp alone:
                                             ' a record newer than the last one kept in this pass
                                             ' is counted as a duplicate and skipped.
-                                            If (lngLast_N_FastAnalog_Stored > 0 And lngStation > lngLast_N_FastAnalog_Stored) Then
+                                            If (lngLast_N_FastAnalog_Stored > 0 And lngRecTimestamp > lngLast_N_FastAnalog_Stored) Then
                                                 ' This condition test the timestamp bewteen the actual record and the first record of the file. If actual is less than first record timestamp, the recordis not saved on the local file and not more analyzed
                                                 p_iCount_Dup_Ana_Fast = p_iCount_Dup_Ana_Fast + 1
                                                 If byFlagDiagLev > 0 Then
@@ -646,13 +646,13 @@ Partial Public Class frmMain
 
                                             Else
 
-                                                If lngStation > p_lngTimestamp Then
+                                                If lngRecTimestamp > p_lngTimestamp Then
                                                     '*** This condition verifies the timestamp bewteen the actual record and the last record of the file. If actual is greater than last record timestamp, the record is saved on the local file.
                                                     strEventStoredRecords(p_iRowData) = stringToSave
                                                     p_iRowData = p_iRowData + 1
                                                     Me.txt_N_FastAnalog_New.Text = p_iRowData.ToString
 
-                                                    lngLast_N_FastAnalog_Stored = lngStation
+                                                    lngLast_N_FastAnalog_Stored = lngRecTimestamp
 
                                                 Else
                                                     If Me.RB_Dn_Only_New.Checked Then
@@ -668,12 +668,12 @@ Partial Public Class frmMain
                                                 '
                                                 ' This string will be shown in the DataGrid
                                                 '
-                                                ReDim sSplitString1(p_iNumLevel)
+                                                ReDim sSplitString1(p_iNumFields)
                                                 sSplitString1(0) = p_iIth.ToString
                                                 ' Unlike the event stage, a record with fewer fields
                                                 ' than columns is not caught here, and the exception
                                                 ' ends the whole download through the outer handler.
-                                                For cntr = 0 To p_iNumLevel - 1
+                                                For cntr = 0 To p_iNumFields - 1
                                                     sSplitString1(cntr + 1) = sSplitString(cntr)
                                                 Next
                                                 DataGrid_Analog_Fast.Rows.Insert(0, sSplitString1)
@@ -757,7 +757,7 @@ Partial Public Class frmMain
                             DataGrid_Analog_Slow.Rows.Clear()
                             DataGrid_Analog_Slow.Visible = False
 
-                            p_iNumLevel = DataGrid_Analog_Slow.ColumnCount
+                            p_iNumFields = DataGrid_Analog_Slow.ColumnCount
                             p_iRowData = 0
 
                             iCount_DL_Record = 0
@@ -802,15 +802,15 @@ Partial Public Class frmMain
                                         stringToSave = ComposeAnalogString(a_lngWords_Prev)
 
                                         '*** Split the record
-                                        sSplitString = stringToSave.Split(sSplitChar, p_iNumLevel)
+                                        sSplitString = stringToSave.Split(sSplitChar, p_iNumFields)
 
                                         'Get the timestamp
-                                        strStation = sSplitString(0)
-                                        If IsNumeric(strStation) Then
+                                        strRecTimestamp = sSplitString(0)
+                                        If IsNumeric(strRecTimestamp) Then
 
-                                            lngStation = CType(strStation, Long)
+                                            lngRecTimestamp = CType(strRecTimestamp, Long)
 
-                                            If (lngLast_N_SlowAnalog_Stored > 0 And lngStation > lngLast_N_SlowAnalog_Stored) Then
+                                            If (lngLast_N_SlowAnalog_Stored > 0 And lngRecTimestamp > lngLast_N_SlowAnalog_Stored) Then
                                                 ' This condition test the timestamp bewteen the actual record and the first record of the file. If actual is less than first record timestamp, the recordis not saved on the local file and not more analyzed
                                                 p_iCount_Dup_Ana_Fast = p_iCount_Dup_Ana_Fast + 1
                                                 If byFlagDiagLev > 0 Then
@@ -821,7 +821,7 @@ Partial Public Class frmMain
 
                                             Else
 
-                                                If lngStation > p_lngTimestamp Then
+                                                If lngRecTimestamp > p_lngTimestamp Then
                                                     strEventStoredRecords(p_iRowData) = stringToSave
                                                     p_iRowData = p_iRowData + 1
                                                     Me.txt_N_SlowAnalog_New.Text = p_iRowData.ToString
@@ -840,9 +840,9 @@ Partial Public Class frmMain
                                                 ' Record added as the first record for showing
                                                 ' This string will be shown in the DataGrid
                                                 '
-                                                ReDim sSplitString1(p_iNumLevel)
+                                                ReDim sSplitString1(p_iNumFields)
                                                 sSplitString1(0) = p_iIth.ToString
-                                                For cntr = 0 To p_iNumLevel - 1
+                                                For cntr = 0 To p_iNumFields - 1
                                                     sSplitString1(cntr + 1) = sSplitString(cntr)
                                                 Next
                                                 DataGrid_Analog_Slow.Rows.Insert(0, sSplitString1)
@@ -917,7 +917,7 @@ Partial Public Class frmMain
                             DataGrid_Analog_OnEvent.Rows.Clear()
                             DataGrid_Analog_OnEvent.Visible = False
 
-                            p_iNumLevel = DataGrid_Analog_OnEvent.ColumnCount
+                            p_iNumFields = DataGrid_Analog_OnEvent.ColumnCount
                             p_iRowData = 0
 
                             iCount_DL_Record = 0
@@ -1017,17 +1017,17 @@ Partial Public Class frmMain
                                             stringToSave = ComposeAnalogString(a_lngWords_Prev)
 
                                             '*** Split the record
-                                            sSplitString = stringToSave.Split(sSplitChar, p_iNumLevel)
+                                            sSplitString = stringToSave.Split(sSplitChar, p_iNumFields)
 
                                             'Get the timestamp
-                                            strStation = sSplitString(0)
-                                            If IsNumeric(strStation) Then
+                                            strRecTimestamp = sSplitString(0)
+                                            If IsNumeric(strRecTimestamp) Then
 
-                                                lngStation = CType(strStation, Long)
+                                                lngRecTimestamp = CType(strRecTimestamp, Long)
 
                                                 ' On-event records get no in-pass timestamp check;
                                                 ' repeats are caught by the head comparison above.
-                                                If lngStation > p_lngTimestamp Then
+                                                If lngRecTimestamp > p_lngTimestamp Then
                                                     strEventStoredRecords(p_iRowData) = stringToSave
                                                     p_iRowData = p_iRowData + 1
                                                     Me.txt_N_AnalogOnEvent_New.Text = p_iRowData.ToString
@@ -1047,9 +1047,9 @@ Partial Public Class frmMain
                                                 ' Record added as the first record for showing
                                                 ' This string will be shown in the DataGrid
                                                 '
-                                                ReDim sSplitString1(p_iNumLevel)
+                                                ReDim sSplitString1(p_iNumFields)
                                                 sSplitString1(0) = p_iIth.ToString
-                                                For cntr = 0 To p_iNumLevel - 1
+                                                For cntr = 0 To p_iNumFields - 1
                                                     sSplitString1(cntr + 1) = sSplitString(cntr)
                                                 Next
 

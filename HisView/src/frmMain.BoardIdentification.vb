@@ -160,15 +160,15 @@ Partial Public Class frmMain
                 Next
                 Query_For_Board = MsgBufferToRead(2)
             Else
-                Dim dropDropText As String = String.Empty
+                Dim strSlaveID As String = String.Empty
                 If blnModbusRTU Then
-                    cod_err = MB_RTU_ReportSlaveID(i32MBAddr, dropDropText)
+                    cod_err = MB_RTU_ReportSlaveID(i32MBAddr, strSlaveID)
                 Else
-                    cod_err = ModbusTcpSock.ReportSlaveID(i32MBAddr, dropDropText)
+                    cod_err = ModbusTcpSock.ReportSlaveID(i32MBAddr, strSlaveID)
                 End If
                 If (cod_err = EnumMessageErrors.R_ERROR_NONE) Then
-                    txtBoardCode.Text = dropDropText
-                    Query_For_Board = dropDropText
+                    txtBoardCode.Text = strSlaveID
+                    Query_For_Board = strSlaveID
                 End If
             End If
             txtBoardCode.Refresh()
@@ -767,7 +767,7 @@ Partial Public Class frmMain
         Dim cod_err As EnumMessageErrors
         Dim i16MBAddr As Int16
         Dim MB_Buff(300) As Integer
-        Dim Board_name As String
+        Dim strSerialNumber As String
         Dim nn As Int32
         Dim stmp As String
 
@@ -784,7 +784,7 @@ Partial Public Class frmMain
                 cod_err = PublicModbusTcpSock.ReadInputRegisters(i16MBAddr, 108, 3, MB_Buff)
             End If
             If (cod_err = EnumMessageErrors.R_ERROR_NONE) Then
-                Board_name = String.Empty
+                strSerialNumber = String.Empty
                 For nn = 0 To 2
                     ' Each register becomes four hex digits. Taking the last four keeps only the
                     ' low 16 bits even if a value arrives sign-extended; for example, Hex(-1) is
@@ -794,10 +794,10 @@ Partial Public Class frmMain
                     stmp = stmp.Substring(stmp.Length - 4, 4)
                     ' Later registers are prepended, so register 110 is leftmost. For example,
                     ' 0x0001, 0x0203 and 0x0A0B read from 108 to 110 give "0A0B02030001".
-                    Board_name = stmp + Board_name
+                    strSerialNumber = stmp + strSerialNumber
                 Next
                 '--- Serial number
-                txtIdCode.Text = Board_name
+                txtIdCode.Text = strSerialNumber
                 txtIdCode.Refresh()
                 Modbus_Request_Serial_Number = True
             Else

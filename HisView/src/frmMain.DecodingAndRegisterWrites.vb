@@ -204,7 +204,7 @@ exit_function:
             Dim bValue As Boolean
 
             Dim lngTemp As Long
-            Dim dateExecutionReset As DateTime
+            Dim dtRecordDate As DateTime
             Dim strArrayFields() As String
             Dim strArrayModify() As String
             Dim Strappo As String
@@ -409,7 +409,7 @@ next_iCol:
             lngStrappo = lngStrappo * 65536
             lngStrappo = lngStrappo + p_lngWords(0)
 
-            dateExecutionReset = Date.Parse("01/01/2000")
+            dtRecordDate = Date.Parse("01/01/2000")
 
             '- 6 BIT 26,27,28,29,30,31 = years from 2000 (values 0-63)
             '- 4 BIT 22,23,24,25 = months (values 1-12)
@@ -418,22 +418,22 @@ next_iCol:
             '- 6 BIT 6,7,8,9,10,11 = minutes (values 0-59)
             '- 6 BIT 0,1,2,3,4,5 = seconds (values 0-59)
 
-            dateExecutionReset = DateAdd("yyyy", GetPart(lngStrappo, 26, 6), "01/01/2000")
+            dtRecordDate = DateAdd("yyyy", GetPart(lngStrappo, 26, 6), "01/01/2000")
             ' Years count from 2000 in 6 bits, so dates reach 2063 at most. Month and day are
             ' 1-based, hence the -1; a 0 steps back one month or day. The month is added before
             ' the day, so an out-of-range day rolls forward: month 2, day 31 in 2000 gives 2
             ' March.
-            dateExecutionReset = DateAdd("m", GetPart(lngStrappo, 22, 4) - 1, CDate(dateExecutionReset))
-            dateExecutionReset = DateAdd("d", GetPart(lngStrappo, 17, 5) - 1, CDate(dateExecutionReset))
-            dateExecutionReset = DateAdd("h", GetPart(lngStrappo, 12, 5), CDate(dateExecutionReset))
-            dateExecutionReset = DateAdd("n", GetPart(lngStrappo, 6, 6), CDate(dateExecutionReset))
-            dateExecutionReset = DateAdd("s", GetPart(lngStrappo, 0, 6), CDate(dateExecutionReset))
+            dtRecordDate = DateAdd("m", GetPart(lngStrappo, 22, 4) - 1, dtRecordDate)
+            dtRecordDate = DateAdd("d", GetPart(lngStrappo, 17, 5) - 1, dtRecordDate)
+            dtRecordDate = DateAdd("h", GetPart(lngStrappo, 12, 5), dtRecordDate)
+            dtRecordDate = DateAdd("n", GetPart(lngStrappo, 6, 6), dtRecordDate)
+            dtRecordDate = DateAdd("s", GetPart(lngStrappo, 0, 6), dtRecordDate)
 
             SbResult.Append(lngStrappo.ToString)
             SbResult.Append(ChSep)
             ' The date is written in the current culture's default format, so the same reading can
             ' produce different text on different machines.
-            SbResult.Append(dateExecutionReset)
+            SbResult.Append(dtRecordDate)
             SbResult.Append(ChSep)
 
             For iFieldInGrid = 0 To iNumFields - 1

@@ -15,7 +15,7 @@ Partial Public Class frmMain
         Dim lngEvTmstmp As Long
         Dim dtDate As DateTime
         Dim usEvent As Short
-        Dim shtHs315status As Long
+        Dim lngEvStatus As Long
         Dim shtGc3xxStatus As Long
         Dim lngLastCanReceive As Long
         Dim lngCurrentCanError As Long
@@ -37,11 +37,11 @@ Partial Public Class frmMain
         Dim strHs315MeasuresStr() As String
         Dim intHs315Measures() As Integer
 
-        Dim StrAlDescriptionIta As String
-        Dim StrAlDescriptionEng As String
-        Dim StrAlDescriptionSpa As String
+        Dim strAlarmCode As String
+        Dim strEventId As String
+        Dim strEnglishDescription As String
         Dim StrEventDevice As String
-        Dim intSeverity As Integer
+        Dim intAlarmIndex As Integer
         Dim intStopPol As Integer
         Dim strEventClass As String
         Dim strAlarmClass As String
@@ -52,7 +52,7 @@ Partial Public Class frmMain
         Dim strAlarmStringPrefixedDescription As String
 
         Dim P250MultiMeasuresString As String
-        Dim intColumns As Integer
+        Dim intMeasureWord As Integer
 
         Dim intBoardStatus As Integer
         Dim strBoardStatus As String
@@ -117,7 +117,7 @@ Partial Public Class frmMain
             lngEvTmstmp = lngEvTmstmp * &H10000
             lngEvTmstmp = lngEvTmstmp + p_lngWords(0)
             usEvent = p_lngWords(2)
-            shtHs315status = p_lngWords(3)
+            lngEvStatus = p_lngWords(3)
 
 
             If IdentiBoard.iHistory_Type = EnumHistoryType.HT_MC100 Then
@@ -153,17 +153,17 @@ Partial Public Class frmMain
                 ' built.
                 Try
 
-                    intColumns = p_lngWords(12)
-                    intHs315Measures(0) = intColumns
+                    intMeasureWord = p_lngWords(12)
+                    intHs315Measures(0) = intMeasureWord
                     ' Words 12 to 14 hold the DC voltage, current and charge values, formatted
                     ' with the units shown.
-                    strHs315MeasuresStr(0) = Convert_Type_to_String(intColumns, EnumConvType.US_04_na, "##0.0", "Vdc")
-                    intColumns = p_lngWords(13)
-                    intHs315Measures(1) = intColumns
-                    strHs315MeasuresStr(1) = Convert_Type_to_String(intColumns, EnumConvType.SS_04_na, "##0.0", "Adc")
-                    intColumns = p_lngWords(14)
-                    intHs315Measures(2) = intColumns
-                    strHs315MeasuresStr(2) = Convert_Type_to_String(intColumns, EnumConvType.US_02, "##0.0", "Ah")
+                    strHs315MeasuresStr(0) = Convert_Type_to_String(intMeasureWord, EnumConvType.US_04_na, "##0.0", "Vdc")
+                    intMeasureWord = p_lngWords(13)
+                    intHs315Measures(1) = intMeasureWord
+                    strHs315MeasuresStr(1) = Convert_Type_to_String(intMeasureWord, EnumConvType.SS_04_na, "##0.0", "Adc")
+                    intMeasureWord = p_lngWords(14)
+                    intHs315Measures(2) = intMeasureWord
+                    strHs315MeasuresStr(2) = Convert_Type_to_String(intMeasureWord, EnumConvType.US_02, "##0.0", "Ah")
 
 
                 Catch ex As Exception
@@ -235,7 +235,7 @@ Partial Public Class frmMain
             ' Integer division binds tighter than And, so this reads (status \ 1) And 7, which is
             ' bits 0 to 2. The same pattern later reads bits 3 to 4 (\ 8 And 3), bits 3 to 5 (\ 8
             ' And 7), bits 6 to 7 (\ 64 And 3) and bits 8 to 9 (\ 256 And 3).
-            intBoardStatus = shtHs315status \ 1 And 7
+            intBoardStatus = lngEvStatus \ 1 And 7
 
             Select Case intBoardStatus
                 Case 0
@@ -264,7 +264,7 @@ Partial Public Class frmMain
 
                 ' On MC100 the mains status sits in bits 3 to 4. Value 3 falls to the Else case
                 ' and is shown as present.
-                Select Case CInt(shtHs315status \ 8 And 3)
+                Select Case CInt(lngEvStatus \ 8 And 3)
 
                     Case 0
                         strMainStatus = MsgRetrieve("frmMain.MainStatus_0", "0-Absent")
@@ -276,10 +276,10 @@ Partial Public Class frmMain
 
                 ' A nonzero And result converts to True. On MC100 the four command flags are bits
                 ' 7 to 10.
-                blnCloseall = shtHs315status And &H80
-                blnCmdBreakers = shtHs315status And &H100
-                blnForceTest = shtHs315status And &H200
-                blnEnable = shtHs315status And &H400
+                blnCloseall = lngEvStatus And &H80
+                blnCmdBreakers = lngEvStatus And &H100
+                blnForceTest = lngEvStatus And &H200
+                blnEnable = lngEvStatus And &H400
 
             Else
 
@@ -289,7 +289,7 @@ Partial Public Class frmMain
                     intEngineStatus = 0
                     strEngineStatus = "-"
                 Else
-                    intEngineStatus = shtHs315status \ 8 And 7
+                    intEngineStatus = lngEvStatus \ 8 And 7
                     Select Case intEngineStatus
                         Case 0
                             strEngineStatus = MsgRetrieve("frmMain.EngineStatus_0", "0-Stopped")
@@ -314,7 +314,7 @@ Partial Public Class frmMain
 
                     ' MC400 labels bits 6 to 7 as bus status with their own message keys, while
                     ' other families label them as generator status.
-                    Select Case CInt(shtHs315status \ 64 And 3)
+                    Select Case CInt(lngEvStatus \ 64 And 3)
                         Case 0
                             strBusGenStatus = MsgRetrieve("frmMain.BusGenStatus_0", "0-Absent")
                         Case 1
@@ -325,7 +325,7 @@ Partial Public Class frmMain
 
                 Else
 
-                    Select Case CInt(shtHs315status \ 64 And 3)
+                    Select Case CInt(lngEvStatus \ 64 And 3)
                         Case 0
                             strBusGenStatus = MsgRetrieve("frmMain.GenStatus_0", "0-Absent")
                         Case 1
@@ -336,7 +336,7 @@ Partial Public Class frmMain
 
                 End If
 
-                Select Case CInt(shtHs315status \ 256 And 3)
+                Select Case CInt(lngEvStatus \ 256 And 3)
                     Case 0
                         strMainStatus = MsgRetrieve("frmMain.MainStatus_0", "0-Absent")
                     Case 1
@@ -347,10 +347,10 @@ Partial Public Class frmMain
 
                 ' On the other families the command flags sit at bits 10 to 13, above the mains
                 ' status in bits 8 to 9.
-                blnCloseall = shtHs315status And &H400
-                blnCmdBreakers = shtHs315status And &H800
-                blnForceTest = shtHs315status And &H1000
-                blnEnable = shtHs315status And &H2000
+                blnCloseall = lngEvStatus And &H400
+                blnCmdBreakers = lngEvStatus And &H800
+                blnForceTest = lngEvStatus And &H1000
+                blnEnable = lngEvStatus And &H2000
 
             End If
 
@@ -516,11 +516,11 @@ Partial Public Class frmMain
 
                         ' These are reset on every pass because the lookup does not run for every
                         ' code, and stale text from the previous register must not carry over.
-                        StrAlDescriptionEng = String.Empty
+                        strEventId = String.Empty
                         StrAlarmDeviceClass = String.Empty
-                        StrAlDescriptionIta = String.Empty
+                        strAlarmCode = String.Empty
                         strEventClass = String.Empty
-                        StrAlDescriptionSpa = String.Empty
+                        strEnglishDescription = String.Empty
 
                         intStopPol = 0
 
@@ -530,13 +530,13 @@ Partial Public Class frmMain
                         ' no lookup runs and the description stays empty.
                         If lngSlaveReg > 0 Then
                             StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_ALARM_CODE, lngSlaveReg,
-                                                            NumLang, StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
-                                                            strEventClass, StrAlDescriptionSpa, intStopPol)
+                                                            NumLang, strEventId, intAlarmIndex, strAlarmCode,
+                                                            strEventClass, strEnglishDescription, intStopPol)
                         Else
                             If strAlarmClass = "E" Then
                                 StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, lngReg, NumLang,
-                                                                StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
-                                                                strEventClass, StrAlDescriptionSpa, intStopPol)
+                                                                strEventId, intAlarmIndex, strAlarmCode,
+                                                                strEventClass, strEnglishDescription, intStopPol)
                                 strAlarmClass = String.Empty
                             End If
 
@@ -548,10 +548,10 @@ Partial Public Class frmMain
                             strAlarmStringType = String.Empty
                             strHistoricRawAlarm = String.Empty
                             strAlarmStringDescription = String.Empty
-                            If Modbus_Request_Alarm_Des(lngSlaveReg, intSeverity, strAlarmStringType, strHistoricRawAlarm,
+                            If Modbus_Request_Alarm_Des(lngSlaveReg, intAlarmIndex, strAlarmStringType, strHistoricRawAlarm,
                                                         strAlarmStringDescription) Then
                                 strAlarmStringPrefixedDescription = strAlarmStringDescription
-                                StrAlDescriptionIta = strHistoricRawAlarm
+                                strAlarmCode = strHistoricRawAlarm
                             End If
                         End If
 
@@ -607,13 +607,13 @@ Partial Public Class frmMain
             ' itself is decoded.
             lngAlarmCode = 0
             strAlarmClass = String.Empty
-            StrAlDescriptionEng = String.Empty
+            strEventId = String.Empty
             StrEventDevice = String.Empty
-            StrAlDescriptionSpa = String.Empty
+            strEnglishDescription = String.Empty
             StrAlarmDeviceClass = String.Empty
 
-            intSeverity = 0
-            StrAlDescriptionIta = String.Empty
+            intAlarmIndex = 0
+            strAlarmCode = String.Empty
             strEventClass = String.Empty
 
             intStopPol = 0
@@ -633,15 +633,15 @@ Partial Public Class frmMain
                 If usEvent < 200 Then
                     lngAlarmCode = 0
                     StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, usEvent, NumLang,
-                                                        StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
-                                                        strEventClass, StrAlDescriptionSpa, intStopPol)
+                                                        strEventId, intAlarmIndex, strAlarmCode,
+                                                        strEventClass, strEnglishDescription, intStopPol)
                     strAlarmClass = String.Empty
                 Else
                     lngAlarmCode = usEvent - 200
                     lngAlarmCode = lngAlarmCode + 11000
                     StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, lngAlarmCode, NumLang,
-                                                        StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
-                                                        strEventClass, StrAlDescriptionSpa, intStopPol)
+                                                        strEventId, intAlarmIndex, strAlarmCode,
+                                                        strEventClass, strEnglishDescription, intStopPol)
                     strAlarmClass = strEventClass
                 End If
 
@@ -681,13 +681,13 @@ Partial Public Class frmMain
                 ' number with 0, and other classes get no description.
                 If lngAlarmCode > 0 Then
                     StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_ALARM_CODE, lngAlarmCode, NumLang,
-                                                        StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
-                                                        strEventClass, StrAlDescriptionSpa, intStopPol)
+                                                        strEventId, intAlarmIndex, strAlarmCode,
+                                                        strEventClass, strEnglishDescription, intStopPol)
                 Else
                     If strAlarmClass = "E" Then
                         StrAlarmDeviceClass = RetrieveEventDescription(String.Empty, KEY_EVENT_ID, usEvent, NumLang,
-                                                        StrAlDescriptionEng, intSeverity, StrAlDescriptionIta,
-                                                        strEventClass, StrAlDescriptionSpa, intStopPol)
+                                                        strEventId, intAlarmIndex, strAlarmCode,
+                                                        strEventClass, strEnglishDescription, intStopPol)
                         strAlarmClass = String.Empty
                     End If
                 End If
@@ -702,20 +702,20 @@ Partial Public Class frmMain
             ' Policy 1 asks for the type only and keeps the looked-up description.
             If intStopPol = 2 Then
 
-                If Modbus_Request_Alarm_Des(lngAlarmCode, intSeverity, strAlarmStringType, strHistoricRawAlarm,
+                If Modbus_Request_Alarm_Des(lngAlarmCode, intAlarmIndex, strAlarmStringType, strHistoricRawAlarm,
                                              strAlarmStringDescription) Then
 
                     strAlarmStringPrefixedDescription = strAlarmStringDescription
                     strAlarmClass = strAlarmStringType
-                    StrAlDescriptionIta = strHistoricRawAlarm 'InternalModbusAlarmCode
+                    strAlarmCode = strHistoricRawAlarm 'InternalModbusAlarmCode
                 End If
 
             ElseIf intStopPol = 1 Then
 
-                If Modbus_Request_Alarm_Type(intSeverity, strAlarmStringType, strHistoricRawAlarm) Then
+                If Modbus_Request_Alarm_Type(intAlarmIndex, strAlarmStringType, strHistoricRawAlarm) Then
 
                     strAlarmClass = strAlarmStringType
-                    StrAlDescriptionIta = strHistoricRawAlarm 'InternalModbusAlarmCode
+                    strAlarmCode = strHistoricRawAlarm 'InternalModbusAlarmCode
 
                 End If
             End If
@@ -729,14 +729,14 @@ Partial Public Class frmMain
             sbHistoryLine.Append(strSepCharStringa)
             sbHistoryLine.Append(usEvent)
             sbHistoryLine.Append(strSepCharStringa)
-            ' StrAlDescriptionIta is written out here as the code column, and after a Modbus
+            ' strAlarmCode is written out here as the code column, and after a Modbus
             ' lookup it holds strHistoricRawAlarm. A code of "0", "000" or empty is written as a
             ' single space so the column stays present.
-            If StrAlDescriptionIta.Trim = "0" Or StrAlDescriptionIta = String.Empty _
-                Or StrAlDescriptionIta = "000" Then
+            If strAlarmCode.Trim = "0" Or strAlarmCode = String.Empty _
+                Or strAlarmCode = "000" Then
                 sbHistoryLine.Append(" ")
             Else
-                sbHistoryLine.Append(strAlarmClass & StrAlDescriptionIta)
+                sbHistoryLine.Append(strAlarmClass & strAlarmCode)
             End If
             sbHistoryLine.Append(strSepCharStringa)
             sbHistoryLine.Append(StrAlarmDeviceClass)
@@ -756,47 +756,47 @@ Partial Public Class frmMain
                 sbHistoryLine.Append(strBusGenStatus)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H100  '8
+                blnBoolStatus = lngEvStatus And &H100  '8
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H200  '9
+                blnBoolStatus = lngEvStatus And &H200  '9
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H400  '10
-
-                StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
-                sbHistoryLine.Append(StrTemp)
-                sbHistoryLine.Append(strSepCharStringa)
-
-                blnBoolStatus = shtHs315status And &H800  '11
+                blnBoolStatus = lngEvStatus And &H400  '10
 
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H1000  '12
+                blnBoolStatus = lngEvStatus And &H800  '11
 
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H2000  '13
+                blnBoolStatus = lngEvStatus And &H1000  '12
 
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H4000  '14
+                blnBoolStatus = lngEvStatus And &H2000  '13
 
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
                 sbHistoryLine.Append(strSepCharStringa)
 
-                blnBoolStatus = shtHs315status And &H8000L  '15
+                blnBoolStatus = lngEvStatus And &H4000  '14
+
+                StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
+                sbHistoryLine.Append(StrTemp)
+                sbHistoryLine.Append(strSepCharStringa)
+
+                blnBoolStatus = lngEvStatus And &H8000L  '15
 
                 StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                 sbHistoryLine.Append(StrTemp)
@@ -836,12 +836,12 @@ Partial Public Class frmMain
                     Dim StrToken() As Char = strOutdelimiter.ToCharArray()
 
                     'primi 2 campi
-                    blnBoolStatus = shtHs315status And &H1L
+                    blnBoolStatus = lngEvStatus And &H1L
                     StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                     sbHistoryLine.Append(StrTemp)
                     sbHistoryLine.Append(strSepCharStringa)
 
-                    blnBoolStatus = shtHs315status And &H2L
+                    blnBoolStatus = lngEvStatus And &H2L
                     StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                     sbHistoryLine.Append(StrTemp)
                     sbHistoryLine.Append(strSepCharStringa)
@@ -996,12 +996,12 @@ Partial Public Class frmMain
                             sbHistoryLine.Append(strBusGenStatus)
                             sbHistoryLine.Append(strSepCharStringa)
 
-                            blnBoolStatus = shtHs315status And &H400  '10
+                            blnBoolStatus = lngEvStatus And &H400  '10
                             StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                             sbHistoryLine.Append(StrTemp)
                             sbHistoryLine.Append(strSepCharStringa)
 
-                            blnBoolStatus = shtHs315status And &H800  '11
+                            blnBoolStatus = lngEvStatus And &H800  '11
                             StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                             sbHistoryLine.Append(StrTemp)
                             sbHistoryLine.Append(strSepCharStringa)
@@ -1034,22 +1034,22 @@ Partial Public Class frmMain
                             sbHistoryLine.Append(strSepCharStringa)
 
 
-                            blnBoolStatus = shtHs315status And &H400  '10
+                            blnBoolStatus = lngEvStatus And &H400  '10
                             StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                             sbHistoryLine.Append(StrTemp)
                             sbHistoryLine.Append(strSepCharStringa)
 
-                            blnBoolStatus = shtHs315status And &H800  '11
+                            blnBoolStatus = lngEvStatus And &H800  '11
                             StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                             sbHistoryLine.Append(StrTemp)
                             sbHistoryLine.Append(strSepCharStringa)
 
-                            blnBoolStatus = shtHs315status And &H1000  '12
+                            blnBoolStatus = lngEvStatus And &H1000  '12
                             StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                             sbHistoryLine.Append(StrTemp)
                             sbHistoryLine.Append(strSepCharStringa)
 
-                            blnBoolStatus = shtHs315status And &H2000  '13
+                            blnBoolStatus = lngEvStatus And &H2000  '13
                             StrTemp = CStr(IIf(blnBoolStatus, "1", "0"))
                             sbHistoryLine.Append(StrTemp)
                             sbHistoryLine.Append(strSepCharStringa)

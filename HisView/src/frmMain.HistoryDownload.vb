@@ -19,7 +19,7 @@ Partial Public Class frmMain
         Try
             Dim img As Image
             ' This counts wait ticks, starting from zero on every call.
-            Dim con_Status As Integer = 0
+            Dim i32WaitTicks As Integer = 0
 
             Dim MessageToDisplay As String
             Dim blnCont As Boolean = True
@@ -54,12 +54,12 @@ Partial Public Class frmMain
                 While blnWaitingResponse = True
                     System.Threading.Thread.Sleep(50)
                     Application.DoEvents()
-                    con_Status += 1
+                    i32WaitTicks += 1
                     ' The counter counts 50 ms ticks. With a limit of 100 the wait lasts at least
                     ' 5 seconds, longer if the handlers run by DoEvents take time. The loop leaves
                     ' once the counter passes the limit, so a timeout ends with the counter at
                     ' limit plus one.
-                    If con_Status > 100 Then
+                    If i32WaitTicks > 100 Then
                         Exit While
                     End If
                 End While
@@ -68,7 +68,7 @@ Partial Public Class frmMain
                 ' cleared on that tick. With a limit of 100, only waits that end within 99 ticks
                 ' go on. On timeout no tab or grid is touched, so the previous download stays on
                 ' screen.
-                If con_Status >= 100 Then
+                If i32WaitTicks >= 100 Then
                     MessageToDisplay = MsgRetrieve("frmMain.ImpossibleToContinue", "Impossible to continue, communication in wait state")
                     MsgBox(MessageToDisplay)
                     blnDownloading = False

@@ -536,16 +536,16 @@ Exit_Function:
     Private Function MB_RTU_Trailer(ByVal strMessage As String) As String
         Dim RetVal As String = String.Empty
         Try
-            Dim status As Integer
+            Dim iCrc As Integer
             Dim lo As Integer
             Dim hi As Integer
             Dim ACH As String
             Dim ACL As String
             Dim CodeArray(20) As Char
             Dim wholeString As String
-            status = CalcCRC16(strMessage)
-            hi = Int(status / 256)
-            lo = status Mod 256
+            iCrc = CalcCRC16(strMessage)
+            hi = Int(iCrc / 256)
+            lo = iCrc Mod 256
             ACH = Chr(hi)
             ACL = Chr(lo)
             wholeString = strMessage
