@@ -10,7 +10,7 @@ Public Class MyAppSettings
     Inherits ApplicationSettingsBase
     Public Version As String
     Public Key_DiagnosticFlag As Int16 = 0
-    Public KeyIdLanguage As Int16 = 2
+    Public KeyIdLanguage As Int16 = EnumLanguages.LANG_ENG
     Public KeyDev1_IP As String = "192.168.1.130"
     Public KeyDev1_GatewayTcpPort As Integer = 502
     Public KeyDev1_SerialPort_COM As String = "COM1"

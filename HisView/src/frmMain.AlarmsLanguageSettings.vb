@@ -116,7 +116,7 @@ Partial Public Class frmMain
 
             ' The caller's index is 1-based and the board's is 0-based, so alarm 1 is written as 0
             ' and alarm 128 as 127.
-            Write_Words(0) = CType(i32AlarmIndex - 1, Int16)
+            Write_Words(0) = i32AlarmIndex - 1
 
             Dim EnumMBErr As EnumMessageErrors
             If blnModbusRTU Then
@@ -193,7 +193,7 @@ Partial Public Class frmMain
             Dim EnumMBErr As EnumMessageErrors
             If i32AlarmIndex > 0 Then
                 ' Passo l'indice e richiede un codice e una descrizione (nota: può esistere solo un codice con indice i32AlarmIndex)
-                Write_Words(0) = CType(i32AlarmIndex - 1, Int16)
+                Write_Words(0) = i32AlarmIndex - 1
                 If blnModbusRTU Then
                     ' Reads 23 registers from 2001. Word 1 is the type, word 2 the code and words
                     ' 3 to 22 the description.

@@ -561,7 +561,7 @@ Partial Public Class frmMain
 
     Private Sub OpenArchivesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenArchivesToolStripMenuItem.Click
         'Update Language
-        lang.LoadFormStrings(CType(frmSavedData.FindForm, Form))
+        lang.LoadFormStrings(frmSavedData.FindForm())
         frmSavedData.Show()
     End Sub
 

@@ -199,7 +199,6 @@ exit_function:
     ''' </summary>
     Public Function ComposeAnalogString(ByRef p_lngWords() As Integer) As String
         Dim strTemp As String = String.Empty
-        Dim strRip As String = String.Empty
         Try
             Dim bValue As Boolean
 
@@ -478,10 +477,8 @@ next_iCol:
                     SbResult.Append(ChSep)
                 End If
             Next iFieldInGrid
-            strRip = SbResult.ToString
+            ComposeAnalogString = SbResult.ToString
             SbResult = Nothing
-
-            ComposeAnalogString = strRip
             Exit Function
 
         Catch ex As Exception

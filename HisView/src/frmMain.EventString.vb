@@ -11,7 +11,6 @@ Partial Public Class frmMain
     Public Function ComposeEventString(ByRef p_lngWords() As Integer) As String
         ' The function returns this empty string whenever any step below throws.
         ComposeEventString = String.Empty
-        Dim StrFirstPart As String
         Dim lngEvTmstmp As Long
         Dim dtDate As DateTime
         Dim usEvent As Short
@@ -1079,12 +1078,9 @@ Partial Public Class frmMain
                 End If
             End If
 
-            StrFirstPart = sbHistoryLine.ToString
+            ComposeEventString = sbHistoryLine.ToString
 
             sbHistoryLine = Nothing
-
-
-            ComposeEventString = StrFirstPart
 
         Catch ex As Exception
 

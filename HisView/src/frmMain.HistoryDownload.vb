@@ -953,8 +953,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' Errors are logged with the method name and no message box is shown. The only visible
             ' sign for the user is the icon staying grey.
-            Dim ErrorMessage As String = ex.Message & "- Board_Download - "
-            Log(ErrorMessage, True, "")
+            Log(ex.Message & "- Board_Download - ", True, "")
         End Try
         ' This runs after both the normal path and the Catch, so blnDownloading is cleared whether
         ' or not an exception was caught.

@@ -22,7 +22,6 @@ Partial Public Class frmMain
             Dim delimitator() As Char = strModel.ToCharArray()
             Dim I32TokenPosition As Integer
             Dim strFieldArray() As String = Nothing
-            Dim I64TimeStamp As Long
             Dim strFromFile As System.IO.StreamReader
             Dim strCurrentRecord As String
             Dim nOfToken As Integer
@@ -48,8 +47,7 @@ Partial Public Class frmMain
                     ' A line that starts with a tab has no timestamp and leaves the result at 0.
                     If I32TokenPosition > 0 Then
                         strLast = strPrevRecord.Substring(0, I32TokenPosition)
-                        I64TimeStamp = CType(strLast, Long)
-                        Retrieve_Last_TimeStamp = I64TimeStamp
+                        Retrieve_Last_TimeStamp = CType(strLast, Long)
                         nOfToken = 4
                         ' The limit of 4 keeps later tabs inside the last field. With fewer than
                         ' three fields the index throws after the timestamp is set, so the

@@ -47,7 +47,6 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim strLocUrl As String
         Dim ex As Exception
-        Dim strLocStack As String
 
         Try
             strBoardFolder = String.Empty
@@ -93,8 +92,7 @@ Partial Public Class frmMain
             '**********************
 
         Catch ex1 As Exception
-            strLocStack = ex1.Message & "- frmMain_Load - Finding Serial Port."
-            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strLocStack, True, "")
+            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(ex1.Message & "- frmMain_Load - Finding Serial Port.", True, "")
         End Try
 
         ' 2016_10_07 introduce una variabile booleana per evitare che siano generati eventi spuri nella fase di inizializzazione.

@@ -15,8 +15,7 @@ Partial Public Class frmSavedData
 
             ' The index is read once and stored, so the list item, the data folder and the
             ' Load_Board call all refer to the same board for the rest of this handler.
-            Dim _iSelectedBoard As Integer = ListBox_Boards.SelectedIndex
-            iSelectedBoard = _iSelectedBoard
+            iSelectedBoard = ListBox_Boards.SelectedIndex
 
             ' Tabs are cleared and added back in a fixed order: Events, Fast, then Slow or
             ' Pretrigger, then OnEvent. The order of the Add calls sets the order of the tabs.
@@ -42,7 +41,7 @@ Partial Public Class frmSavedData
             ' The model is the text before the first underscore, e.g. "MC400_0001" gives x(0) =
             ' "MC400". With no underscore, x(0) is the whole item text. Every branch below depends
             ' on this value.
-            Dim x() As String = str_Board.Split(CChar("_"))
+            Dim x() As String = str_Board.Split("_"c)
 
             'board configurabile
             If HistoryLogConfigurable.boardConfigured.Contains(x(0)) Then
