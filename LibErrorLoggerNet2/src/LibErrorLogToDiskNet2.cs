@@ -111,8 +111,7 @@ namespace LibErrorLoggerNet2
               }
             catch (System.Exception ex)
               {
-              System.Exception E = ex;
-              strErrDescription = "Log File [" + strFlName + "]: " + E.Message;
+              strErrDescription = "Log File [" + strFlName + "]: " + ex.Message;
               // This exception is caught by the outer handler, which overwrites strErrDescription
               // with the same text.
               throw new ApplicationException("Cannot write to error file '" + strFName + "'");
@@ -128,9 +127,8 @@ namespace LibErrorLoggerNet2
           }
         catch (System.Exception ex)
           {
-          System.Exception E = ex;
           // Estraggo il motivo        
-          strErrDescription = "Log File [" + strFlName + "]: " + E.Message;
+          strErrDescription = "Log File [" + strFlName + "]: " + ex.Message;
           }
         }
         // flRet is true only when WriteLine completed.

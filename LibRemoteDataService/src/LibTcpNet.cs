@@ -152,7 +152,7 @@ namespace LibRemoteDataService
                 else if (ObjType == typeof(char))
                 {
                     // An empty Source throws here and yields an empty string, not a char.
-                    tmp = ((string)Source).ToCharArray()[0];
+                    tmp = Source.ToCharArray()[0];
                 }
                 else if (ObjType == typeof(string))
                 {

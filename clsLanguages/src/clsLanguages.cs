@@ -52,11 +52,9 @@ namespace clsLanguages
             {
                 string strErrorWhere;
                 strErrorWhere = Err.Message + "- clsLanguages : LoadFormStrings - ScanControls call";
-                bool blnWriteLogOnFile;
-                blnWriteLogOnFile = true;
                 string strNull;
                 strNull = "";
-                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
             }
         }
 
@@ -86,12 +84,10 @@ namespace clsLanguages
                     // cerca form name nel dictionary
                     if (m_Dict.ContainsKey(FormName))
                     {
-                        string sText;
-                        sText = m_Dict[FormName];
                         // The product version is appended directly to the translated title with no
                         // separator, so the language file entry must carry any trailing space or
                         // dash itself.
-                        objControl.Text = sText + Application.ProductVersion;
+                        objControl.Text = m_Dict[FormName] + Application.ProductVersion;
                     }
                 }
                 // ---------------------------------
@@ -162,8 +158,7 @@ namespace clsLanguages
                                     WinControlContainer += objControl.Name;
                                 }
                                 // SCAN recursively all children
-                                var scan_to = objControl.Controls.Count - 1;
-                                for (int i = 0, loopTo = scan_to; i <= loopTo; i++)
+                                for (int i = 0, loopTo = objControl.Controls.Count - 1; i <= loopTo; i++)
                                 {
                                     Control objChild = objControl.Controls[i];
                                     ScanControls(objChild, iLevel, WinControlContainer);
@@ -181,8 +176,7 @@ namespace clsLanguages
                                     WinControlContainer += ".";
                                 WinControlContainer += objControl.Name;
                                 // SCAN recursively all Headers
-                                var scan_to1 = grdGriglia.ColumnCount - 1;
-                                for (int i = 0, loopTo1 = scan_to1; i <= loopTo1; i++)
+                                for (int i = 0, loopTo1 = grdGriglia.ColumnCount - 1; i <= loopTo1; i++)
                                 {
                                     string MenuValue;
                                     // Grid header keys use the column index, e.g. "FORM1.GRID1.0"
@@ -192,9 +186,7 @@ namespace clsLanguages
                                     MenuValue = MenuValue.ToUpper();
                                     if (m_Dict.ContainsKey(MenuValue))
                                     {
-                                        string sText;
-                                        sText = m_Dict[MenuValue];
-                                        grdGriglia.Columns[i].HeaderText = sText;
+                                        grdGriglia.Columns[i].HeaderText = m_Dict[MenuValue];
                                     }
                                 }
                             }
@@ -202,11 +194,9 @@ namespace clsLanguages
                             {
                                 string strErrorWhere;
                                 strErrorWhere = Err.Message + "- clsLanguages : ScanControls - DataGridView";
-                                bool blnWriteLogOnFile;
-                                blnWriteLogOnFile = true;
                                 string strNull;
                                 strNull = "";
-                                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                             }
 
                             break;
@@ -221,9 +211,8 @@ namespace clsLanguages
                                     WinControlContainer += ".";
                                 WinControlContainer += objControl.Name;
                                 // Per ogni item del menu
-                                var scan_to2 = mnuMenu.Items.Count - 1;
                                 // Per ogni item del Menu
-                                for (int i = 0, loopTo2 = scan_to2; i <= loopTo2; i++)
+                                for (int i = 0, loopTo2 = mnuMenu.Items.Count - 1; i <= loopTo2; i++)
                                 {
                                     string MenuValue;
                                     // Menu keys are positional: "FORM1.MENUSTRIP1.2" is the third
@@ -233,9 +222,7 @@ namespace clsLanguages
                                     MenuValue = MenuValue.ToUpper();
                                     if (m_Dict.ContainsKey(MenuValue))
                                     {
-                                        string sText;
-                                        sText = m_Dict[MenuValue];
-                                        mnuMenu.Items[i].Text = sText;
+                                        mnuMenu.Items[i].Text = m_Dict[MenuValue];
                                     }
                                     else
                                     {
@@ -252,16 +239,13 @@ namespace clsLanguages
                                         var PriMenu = (ToolStripMenuItem)mnuMenu.Items[i];
                                         if (PriMenu.DropDownItems.Count > 0)
                                         {
-                                            var scan_to3 = PriMenu.DropDownItems.Count - 1;
-                                            for (int j = 0, loopTo3 = scan_to3; j <= loopTo3; j++)
+                                            for (int j = 0, loopTo3 = PriMenu.DropDownItems.Count - 1; j <= loopTo3; j++)
                                             {
                                                 MenuValue = WinControlContainer + "." + i + "." + j;
                                                 MenuValue = MenuValue.ToUpper();
                                                 if (m_Dict.ContainsKey(MenuValue))
                                                 {
-                                                    string sText;
-                                                    sText = m_Dict[MenuValue];
-                                                    PriMenu.DropDownItems[j].Text = sText;
+                                                    PriMenu.DropDownItems[j].Text = m_Dict[MenuValue];
                                                 }
                                                 // Se Secondo SottoMenu
                                                 try
@@ -272,16 +256,13 @@ namespace clsLanguages
                                                         var SecMenu = (ToolStripMenuItem)PriMenu.DropDownItems[j];
                                                         if (SecMenu.DropDownItems.Count > 0)
                                                         {
-                                                            var scan_to4 = SecMenu.DropDownItems.Count - 1;
-                                                            for (int k = 0, loopTo4 = scan_to4; k <= loopTo4; k++)
+                                                            for (int k = 0, loopTo4 = SecMenu.DropDownItems.Count - 1; k <= loopTo4; k++)
                                                             {
                                                                 MenuValue = WinControlContainer + "." + i + "." + j + "." + k;
                                                                 MenuValue = MenuValue.ToUpper();
                                                                 if (m_Dict.ContainsKey(MenuValue))
                                                                 {
-                                                                    string sText;
-                                                                    sText = m_Dict[MenuValue];
-                                                                    SecMenu.DropDownItems[k].Text = sText;
+                                                                    SecMenu.DropDownItems[k].Text = m_Dict[MenuValue];
                                                                 }
                                                                 // se Combobox
                                                                 if (SecMenu.DropDownItems[k].GetType() == typeof(ToolStripComboBox))
@@ -292,8 +273,7 @@ namespace clsLanguages
                                                                         var cboCombo = (ToolStripComboBox)SecMenu.DropDownItems[k];
                                                                         if (cboCombo.Items.Count > 0)
                                                                         {
-                                                                            var scan_to5 = cboCombo.Items.Count - 1;
-                                                                            for (int l = 0, loopTo5 = scan_to5; l <= loopTo5; l++)
+                                                                            for (int l = 0, loopTo5 = cboCombo.Items.Count - 1; l <= loopTo5; l++)
                                                                             {
                                                                                 // Combo entries are replaced by index with the
                                                                                 // translated string, so any non-string objects held
@@ -302,9 +282,7 @@ namespace clsLanguages
                                                                                 MenuValue = MenuValue.ToUpper();
                                                                                 if (m_Dict.ContainsKey(MenuValue))
                                                                                 {
-                                                                                    string sText;
-                                                                                    sText = m_Dict[MenuValue];
-                                                                                    cboCombo.Items[l] = sText;
+                                                                                    cboCombo.Items[l] = m_Dict[MenuValue];
                                                                                 }
                                                                             }
                                                                         }
@@ -313,11 +291,9 @@ namespace clsLanguages
                                                                     {
                                                                         string strErrorWhere;
                                                                         strErrorWhere = Err.Message + "- clsLanguages : ScanControls - MenuStrip - Combobox";
-                                                                        bool blnWriteLogOnFile;
-                                                                        blnWriteLogOnFile = true;
                                                                         string strNull;
                                                                         strNull = "";
-                                                                        LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                                                                        LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                                                                     }
                                                                 }
                                                             }
@@ -328,11 +304,9 @@ namespace clsLanguages
                                                 {
                                                     string strErrorWhere;
                                                     strErrorWhere = Err.Message + "- clsLanguages : ScanControls - MenuStrip - secondo Sottomenu'";
-                                                    bool blnWriteLogOnFile;
-                                                    blnWriteLogOnFile = true;
                                                     string strNull;
                                                     strNull = "";
-                                                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                                                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                                                 }
                                             }
                                         }
@@ -341,11 +315,9 @@ namespace clsLanguages
                                     {
                                         string strErrorWhere;
                                         strErrorWhere = Err.Message + "- clsLanguages : ScanControls - MenuStrip - Sottomenu'";
-                                        bool blnWriteLogOnFile;
-                                        blnWriteLogOnFile = true;
                                         string strNull;
                                         strNull = "";
-                                        LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                                        LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                                     }
                                 }
                             }
@@ -353,11 +325,9 @@ namespace clsLanguages
                             {
                                 string strErrorWhere;
                                 strErrorWhere = Err.Message + "- clsLanguages : ScanControls - MenuStrip";
-                                bool blnWriteLogOnFile;
-                                blnWriteLogOnFile = true;
                                 string strNull;
                                 strNull = "";
-                                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                             }
 
                             break;
@@ -368,11 +338,9 @@ namespace clsLanguages
             {
                 string strErrorWhere;
                 strErrorWhere = Err.Message + "- clsLanguages : ScanControls - Error during scanning windows controls. Level=" + Conversions.ToString(iLevel);
-                bool blnWriteLogOnFile;
-                blnWriteLogOnFile = true;
                 string strNull;
                 strNull = "";
-                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
             }
         }
 
@@ -417,11 +385,9 @@ namespace clsLanguages
                 {
                     string strErrorWhere;
                     strErrorWhere = Err.Message + "- clsLanguages : WriteControlsNotFound - Deleting prec Log File";
-                    bool blnWriteLogOnFile;
-                    blnWriteLogOnFile = true;
                     string strNull;
                     strNull = "";
-                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                 }
 
                 // The file is opened and closed on every miss, so each record reaches disk even if
@@ -437,11 +403,9 @@ namespace clsLanguages
                     // Gestione errore di inserimento nel file dei testi risalvati
                     string strErrorWhere;
                     strErrorWhere = Err.Message + "- clsLanguages : WriteControlsNotFound - Cannot write to error file '" + memoNotFoundFile + "'";
-                    bool blnWriteLogOnFile;
-                    blnWriteLogOnFile = true;
                     string strNull;
                     strNull = "";
-                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                 }
                 finally
                 {
@@ -534,11 +498,9 @@ namespace clsLanguages
                 {
                     string strErrorWhere;
                     strErrorWhere = "clsLanguages : InitMessages - " + m_strFileName + " Language file not found";
-                    bool blnWriteLogOnFile;
-                    blnWriteLogOnFile = true;
                     string strNull;
                     strNull = "";
-                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                    LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                 }
                 else
                 {
@@ -626,11 +588,9 @@ namespace clsLanguages
                                             {
                                                 string strErrorWhere;
                                                 strErrorWhere = Err.Message + "- clsLanguages : InitMessages - Error adding language dictionary";
-                                                bool blnWriteLogOnFile;
-                                                blnWriteLogOnFile = true;
                                                 string strNull;
                                                 strNull = "";
-                                                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                                                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                                             }
                                         }
                                     }
@@ -641,22 +601,18 @@ namespace clsLanguages
                         {
                             string strErrorWhere;
                             strErrorWhere = "clsLanguages : InitMessages - Language not found in language file";
-                            bool blnWriteLogOnFile;
-                            blnWriteLogOnFile = true;
                             string strNull;
                             strNull = "";
-                            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                            LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                         }
                     }
                     catch (Exception Err)
                     {
                         string strErrorWhere;
                         strErrorWhere = Err.Message + "- clsLanguages : InitMessages - Error in dictionary loading ...";
-                        bool blnWriteLogOnFile;
-                        blnWriteLogOnFile = true;
                         string strNull;
                         strNull = "";
-                        LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                        LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
                     }
                     finally
                     {
@@ -673,11 +629,9 @@ namespace clsLanguages
             {
                 string strErrorWhere;
                 strErrorWhere = Err.Message + "- clsLanguages : InitMessages - Error during text file loading ...";
-                bool blnWriteLogOnFile;
-                blnWriteLogOnFile = true;
                 string strNull;
                 strNull = "";
-                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, blnWriteLogOnFile, ref strNull);
+                LibErrorLoggerNet2.LibErrorLogToDiskNet2.Log(strErrorWhere, true, ref strNull);
             }
         }
     }

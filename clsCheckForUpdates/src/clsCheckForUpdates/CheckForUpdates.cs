@@ -149,10 +149,10 @@ namespace clsCheckForUpdates
                                 string localTemporaryFolder = locInfo.temporaryFolder;
 
                                 string subLocalFolder = locInfo.localFolder;
-                                string serverFolder = subFolder.localFolder;
-                                if (serverFolder.Length > 0 && !serverFolder.Equals("."))
+                                string localSubFolderName = subFolder.localFolder;
+                                if (localSubFolderName.Length > 0 && !localSubFolderName.Equals("."))
                                 {
-                                    subLocalFolder = new Uri(Path.Combine(subLocalFolder, serverFolder)).LocalPath;
+                                    subLocalFolder = new Uri(Path.Combine(subLocalFolder, localSubFolderName)).LocalPath;
                                 }
 
                                 Task<List<string>> task_From = getFilesList(ftp_Client, subFolder.remoteFolder.Trim(), subFolder.fileExtensions);
@@ -265,7 +265,6 @@ namespace clsCheckForUpdates
                                                         fileNameSrc = removeVersionFromFileName(fileNameSrc, true); //-- Remove the version from the downloaded file name and ...
                                                         fileNameDstToCompare = removeVersionFromFileName(fileNameDstToCompare, false);  //-- ... and the corrisponding file in the current folder, to manage the progrees upgrade in the same ftp folder 
 
-                                                        needCopy = true;
                                                         needCopy = true;
                                                         if (File.Exists(fileNameDstToCompare))
                                                         {
@@ -724,8 +723,7 @@ namespace clsCheckForUpdates
                         }
                         if (!cancelTask.IsCanceled)
                         {
-                            FtpListItem[] result = await cancelTask;
-                            fileList = result;
+                            fileList = await cancelTask;
                         }
                     } // dispose the task
                 }

@@ -38,7 +38,7 @@ namespace clsCheckForUpdates.Utility
                 switch (n)
                 {
                     case 0:
-                        newChar = (char)randomTool.Next((int)'0', (int)'9');
+                        newChar = (char)randomTool.Next('0', '9');
                         break;
 
                     case 1:
@@ -46,7 +46,7 @@ namespace clsCheckForUpdates.Utility
                         break;
 
                     default:
-                        newChar = (char)randomTool.Next((int)'a', (int)'z');
+                        newChar = (char)randomTool.Next('a', 'z');
                         break;
                 }
                 result.Append(newChar);
