@@ -20,8 +20,8 @@ Public Class LibModbusTCP
     Const LEN_TCP_HEADER As Integer = 6
 
     ''' <summary>
-    ''' Transaction counter shared by every request from this instance. Trailer advances it once per
-    ''' frame, so replies can be matched to their request.
+    ''' Transaction counter shared by every request from this instance. AddMbapHeader advances it
+    ''' once per frame, so replies can be matched to their request.
     ''' </summary>
     Private mTranID As Long
 
@@ -166,7 +166,7 @@ Public Class LibModbusTCP
 
 
     Public Function SendRequestModbusTCP(theTxMsg As String, ByRef TheRxMsg As Byte()) As EnumMessageErrors
-        Dim blnWaitEndTimeOut As Boolean = False
+        Dim blnReconnectTried As Boolean = False
         SendRequestModbusTCP = EnumMessageErrors.R_ERROR_NO_RESPONSE_DEVICE
         '--- Connect to the device ---
         Dim Index As Integer
@@ -194,12 +194,12 @@ Public Class LibModbusTCP
                 Available = theSocket.Receive(BuffRx)
             End If
         Catch ex As Exception
-            ' blnWaitEndTimeOut allows one reconnect per call, shared between the drain step and
+            ' blnReconnectTried allows one reconnect per call, shared between the drain step and
             ' the send step. A second failure returns R_ERROR_TIMEOUT.
-            If blnWaitEndTimeOut Then
+            If blnReconnectTried Then
                 Return EnumMessageErrors.R_ERROR_TIMEOUT
             End If
-            blnWaitEndTimeOut = True
+            blnReconnectTried = True
             If Not Connect(True) Then
                 Return EnumMessageErrors.R_ERROR_TIMEOUT
             End If
@@ -214,12 +214,12 @@ Public Class LibModbusTCP
             ' it.
             theSocket.Send(bMessageTx)
         Catch ex As Exception
-            If blnWaitEndTimeOut Then
+            If blnReconnectTried Then
                 SendRequestModbusTCP = EnumMessageErrors.R_ERROR_TIMEOUT
                 LibErrorLogToDiskNet2.Log(ex.Message & " - SendRequestModbusTCP: on send (1)", True, "")
                 Return SendRequestModbusTCP
             End If
-            blnWaitEndTimeOut = True
+            blnReconnectTried = True
             If Not Connect(True) Then
                 SendRequestModbusTCP = EnumMessageErrors.R_ERROR_TIMEOUT
                 LibErrorLogToDiskNet2.Log(ex.Message & " - SendRequestModbusTCP: on send (2)", True, "")
@@ -393,7 +393,7 @@ Public Class LibModbusTCP
 
         End If
     End Function
-    Private Function CheckResponseData(strMessageTx() As Byte, strMessageRx() As Byte) As EnumMessageErrors
+    Private Function CheckResponseData(bytMessageTx() As Byte, bytMessageRx() As Byte) As EnumMessageErrors
         ' *** BUG 04/04/2014 *** 
         CheckResponseData = EnumMessageErrors.R_ERROR_NONE
 
@@ -402,13 +402,13 @@ Public Class LibModbusTCP
             Dim intFunctionCodeTx, intFunctionCodeRx As Integer
             Dim intExceptionCode As Integer
             '--- check transaction ID ---
-            lngTranIDRx = strMessageRx(0)
+            lngTranIDRx = bytMessageRx(0)
             lngTranIDRx *= 256
-            lngTranIDRx += strMessageRx(1)
+            lngTranIDRx += bytMessageRx(1)
 
-            lngTranIDTx = strMessageTx(0)
+            lngTranIDTx = bytMessageTx(0)
             lngTranIDTx *= 256
-            lngTranIDTx += strMessageTx(1)
+            lngTranIDTx += bytMessageTx(1)
 
             ' A mismatch is recorded but checking continues. An exception code found below
             ' replaces it; otherwise R_ERROR_STRUCT is returned.
@@ -416,14 +416,14 @@ Public Class LibModbusTCP
                 CheckResponseData = EnumMessageErrors.R_ERROR_STRUCT
             End If
             '--- function code ---
-            intFunctionCodeTx = strMessageTx(7)
-            intFunctionCodeRx = strMessageRx(7)
+            intFunctionCodeTx = bytMessageTx(7)
+            intFunctionCodeRx = bytMessageRx(7)
 
             ' Bit 0x80 of the function code marks an exception reply. Its exception code is in
             ' byte 8.
             If (intFunctionCodeRx And &H80) Then
                 '--- exception code ----
-                intExceptionCode = strMessageRx(8)
+                intExceptionCode = bytMessageRx(8)
 
                 ' error code
                 Select Case intExceptionCode
@@ -484,12 +484,12 @@ Public Class LibModbusTCP
         Dim strMessageTx As String = MakeReadInputRegisters(BusAddress, FirstRegister, NumberOfRegisters)
         Dim Ris As EnumMessageErrors
         ' Initial receive buffer. SendRequestModbusTCP replaces it with the received bytes.
-        Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
+        Dim bytMessageRx(300) As Byte
+        Ris = SendRequestModbusTCP(strMessageTx, bytMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
             ' A reply that passed the header checks but fails parsing is reported as
             ' R_ERROR_ELAB_RX, not as a communication error.
-            If ElabReadInputRegisters(strMessageRx, ResultWord) Then
+            If ElabReadInputRegisters(bytMessageRx, ResultWord) Then
                 ReadInputRegisters = EnumMessageErrors.R_ERROR_NONE
             Else
                 ReadInputRegisters = EnumMessageErrors.R_ERROR_ELAB_RX
@@ -521,7 +521,7 @@ Public Class LibModbusTCP
         ns.Append(Chr(NumberOfRegisters \ 256))   'Number of registers high
         ns.Append(Chr((NumberOfRegisters Mod 256)))     'Number of registers low
         ris = ns.ToString()
-        ris = Trailer(ris)
+        ris = AddMbapHeader(ris)
 
         Return ris
     End Function
@@ -582,10 +582,10 @@ Public Class LibModbusTCP
         ReadHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadHoldingRegisters(BusAddress, FirstRegister, NumberOfRegisters)
         Dim Ris As EnumMessageErrors
-        Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
+        Dim bytMessageRx(300) As Byte
+        Ris = SendRequestModbusTCP(strMessageTx, bytMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
-            If ElabReadHoldingRegisters(strMessageRx, ResultWord) Then
+            If ElabReadHoldingRegisters(bytMessageRx, ResultWord) Then
                 ReadHoldingRegisters = EnumMessageErrors.R_ERROR_NONE
             Else
                 ReadHoldingRegisters = EnumMessageErrors.R_ERROR_ELAB_RX
@@ -614,7 +614,7 @@ Public Class LibModbusTCP
         ns.Append(Chr(NumberOfRegisters \ 256))  'Number of registers high
         ns.Append(Chr((NumberOfRegisters Mod 256)))    'Number of registers low
         ris = ns.ToString()
-        ris = Trailer(ris)
+        ris = AddMbapHeader(ris)
         MakeReadHoldingRegisters = ris
 
     End Function
@@ -670,10 +670,10 @@ Public Class LibModbusTCP
         PresetHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakePresetHoldingRegisters(BusAddress, FirstRegister, NumberOfRegisters, Words)
         Dim Ris As EnumMessageErrors
-        Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
+        Dim bytMessageRx(300) As Byte
+        Ris = SendRequestModbusTCP(strMessageTx, bytMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
-            If ElabPresetHoldingRegisters(strMessageRx, strMessageTx) Then
+            If ElabPresetHoldingRegisters(bytMessageRx, strMessageTx) Then
                 PresetHoldingRegisters = EnumMessageErrors.R_ERROR_NONE
             Else
                 PresetHoldingRegisters = EnumMessageErrors.R_ERROR_ELAB_RX
@@ -728,7 +728,7 @@ Public Class LibModbusTCP
             Next
         End If
 
-        ris = Trailer(ris)
+        ris = AddMbapHeader(ris)
         Return ris
 
     End Function
@@ -812,10 +812,10 @@ Public Class LibModbusTCP
         ReadAndWriteHoldingRegisters = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadAndWriteHoldingRegisters(BusAddress, WriteFirstRegister, WriteNumberOfRegisters, Write_Words, ReadFirstRegister, ReadNumberOfRegisters)
         Dim Ris As EnumMessageErrors
-        Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
+        Dim bytMessageRx(300) As Byte
+        Ris = SendRequestModbusTCP(strMessageTx, bytMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
-            If ElabReadAndWriteHoldingRegisters(strMessageRx, strMessageTx, Read_Words) Then
+            If ElabReadAndWriteHoldingRegisters(bytMessageRx, strMessageTx, Read_Words) Then
                 ReadAndWriteHoldingRegisters = EnumMessageErrors.R_ERROR_NONE
             Else
                 ReadAndWriteHoldingRegisters = EnumMessageErrors.R_ERROR_ELAB_RX
@@ -863,7 +863,7 @@ Public Class LibModbusTCP
             ris += Chr(W \ 256)
             ris += Chr(W Mod 256)
         Next
-        ris = Trailer(ris)
+        ris = AddMbapHeader(ris)
 
         Return ris
 
@@ -936,10 +936,10 @@ Public Class LibModbusTCP
         ReadDeviceID = EnumMessageErrors.R_ERROR_TIMEOUT
         Dim strMessageTx As String = MakeReadDeviceID(BusAddress)
         Dim Ris As EnumMessageErrors
-        Dim strMessageRx(300) As Byte
-        Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
+        Dim bytMessageRx(300) As Byte
+        Ris = SendRequestModbusTCP(strMessageTx, bytMessageRx)
         If Ris = EnumMessageErrors.R_ERROR_NONE Then
-            If ElabReadDeviceID(strMessageRx, strResultID) Then
+            If ElabReadDeviceID(bytMessageRx, strResultID) Then
                 ReadDeviceID = EnumMessageErrors.R_ERROR_NONE
             Else
                 ReadDeviceID = EnumMessageErrors.R_ERROR_ELAB_RX
@@ -966,7 +966,7 @@ Public Class LibModbusTCP
         ns.Append(ChrW(&H1))       'Code Lev id
         ns.Append(ChrW(&H0))       'Number Object (Always zero)
         ris = ns.ToString()
-        ris = Trailer(ris)
+        ris = AddMbapHeader(ris)
 
         Return ris
     End Function
@@ -1062,10 +1062,10 @@ Public Class LibModbusTCP
 
             Dim strMessageTx As String = MakeReportSlaveID(BusAddress)
             Dim Ris As EnumMessageErrors
-            Dim strMessageRx(300) As Byte
-            Ris = SendRequestModbusTCP(strMessageTx, strMessageRx)
+            Dim bytMessageRx(300) As Byte
+            Ris = SendRequestModbusTCP(strMessageTx, bytMessageRx)
             If Ris = EnumMessageErrors.R_ERROR_NONE Then
-                If ElabReportSlaveID(strMessageRx, strResultID) Then
+                If ElabReportSlaveID(bytMessageRx, strResultID) Then
                     returNumb = EnumMessageErrors.R_ERROR_NONE
                 Else
                     returNumb = EnumMessageErrors.R_ERROR_ELAB_RX
@@ -1094,7 +1094,7 @@ Public Class LibModbusTCP
         ns.Append(Chr(BusAddress))        'Modbus address
         ns.Append(ChrW(EnumModbusOpcodes.REPORT_SLAVE_ID)) 'Function number
         ris = ns.ToString()
-        ris = Trailer(ris)
+        ris = AddMbapHeader(ris)
 
         Return ris
     End Function
@@ -1151,7 +1151,7 @@ Public Class LibModbusTCP
         Return returnValue
     End Function
     '--------------------------------
-    Private Function Trailer(ByVal strMessage As String) As String
+    Private Function AddMbapHeader(ByVal strMessage As String) As String
 
         ' Puts the MBAP header in front of the unit id and PDU: transaction ID, protocol ID 0, and
         ' length, each two bytes high first.
@@ -1179,7 +1179,7 @@ Public Class LibModbusTCP
         ris &= Chr(nShort \ 256) & Chr(nShort Mod 256)
 
 
-        Trailer = ris & strMessage
+        AddMbapHeader = ris & strMessage
 
     End Function
 

@@ -456,7 +456,7 @@ Public Class PrivenoModbusTCP
         MessageStructComplete.Append(Chr(NumberOfRegisters Mod 256))
 
         MakeReadInputRegisters = MessageStructComplete.ToString
-        MakeReadInputRegisters = Trailer(MakeReadInputRegisters)
+        MakeReadInputRegisters = AddMbapHeader(MakeReadInputRegisters)
 
     End Function
 
@@ -532,7 +532,7 @@ Public Class PrivenoModbusTCP
         MessageStructComplete.Append(Chr(NumberOfRegisters Mod 256))
 
         MakeReadHoldingRegisters = MessageStructComplete.ToString
-        MakeReadHoldingRegisters = Trailer(MakeReadHoldingRegisters)
+        MakeReadHoldingRegisters = AddMbapHeader(MakeReadHoldingRegisters)
 
     End Function
 
@@ -632,7 +632,7 @@ Public Class PrivenoModbusTCP
 
         End If
 
-        MakePresetHoldingRegisters = Trailer(MakePresetHoldingRegisters)
+        MakePresetHoldingRegisters = AddMbapHeader(MakePresetHoldingRegisters)
     End Function
 
     '------------------------------------------------------------------
@@ -728,7 +728,7 @@ Public Class PrivenoModbusTCP
 
         Next
 
-        MakeReadAndWriteHoldingRegisters = Trailer(MakeReadAndWriteHoldingRegisters)
+        MakeReadAndWriteHoldingRegisters = AddMbapHeader(MakeReadAndWriteHoldingRegisters)
 
     End Function
     Public Function ElabReadAndWriteHoldingRegisters(ByVal MessageRx() As Byte, ByVal MessageTx As String, ByVal ResultWords() As Integer) As Boolean
@@ -831,7 +831,7 @@ Public Class PrivenoModbusTCP
         MessageStructComplete.Append(Chr(0))
 
         MakeReadDeviceID = MessageStructComplete.ToString
-        MakeReadDeviceID = Trailer(MakeReadDeviceID)
+        MakeReadDeviceID = AddMbapHeader(MakeReadDeviceID)
 
     End Function
 
@@ -926,7 +926,7 @@ Public Class PrivenoModbusTCP
         MessageStructComplete.Append(Chr(EnumModbusOpcodes.REPORT_SLAVE_ID))
 
         MakeReportSlaveID = MessageStructComplete.ToString
-        MakeReportSlaveID = Trailer(MakeReportSlaveID)
+        MakeReportSlaveID = AddMbapHeader(MakeReportSlaveID)
 
     End Function
 
@@ -975,7 +975,7 @@ Public Class PrivenoModbusTCP
     ''' first. Example: the PDU Chr(1) Chr(3) Chr(0) Chr(9) Chr(0) Chr(2) with a new ID of 5 gives
     ''' header 0,5,0,0,0,6, so 12 characters go out.
     ''' </summary>
-    Private Function Trailer(ByVal strMessage As String) As String
+    Private Function AddMbapHeader(ByVal strMessage As String) As String
 
         Dim i As Short
         Dim lung As Long
@@ -989,20 +989,20 @@ Public Class PrivenoModbusTCP
         End If
         i = mTranID
 
-        Trailer = ""
-        Trailer += Chr(i \ 256)
-        Trailer += Chr(i Mod 256)
-        Trailer += Chr(0)
-        Trailer += Chr(0)
+        AddMbapHeader = ""
+        AddMbapHeader += Chr(i \ 256)
+        AddMbapHeader += Chr(i Mod 256)
+        AddMbapHeader += Chr(0)
+        AddMbapHeader += Chr(0)
 
         ' The length counts the unit ID and the rest of the PDU, one character for each byte, so
         ' the PDU must stay under 32768 characters to fit in i.
         lung = Len(strMessage)
         i = lung
-        Trailer += Chr(i \ 256)
-        Trailer += Chr(i Mod 256)
+        AddMbapHeader += Chr(i \ 256)
+        AddMbapHeader += Chr(i Mod 256)
 
-        Trailer += strMessage
+        AddMbapHeader += strMessage
 
     End Function
 
