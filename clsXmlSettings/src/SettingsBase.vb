@@ -25,7 +25,8 @@ Public MustInherit Class SettingsBase
     ''' </summary>
     Protected Sub New()
         ' Each instance subscribes here, so the handler keeps it reachable until the process
-        ' ends. MemberwiseClone runs no constructor, so the snapshot copies never subscribe.
+        ' ends. MemberwiseClone runs no constructor, so the snapshot copies never subscribe, and
+        ' Load and HasChanges unsubscribe the temporary instances they create.
         AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf ProcessExit
     End Sub
 
@@ -100,7 +101,7 @@ Public MustInherit Class SettingsBase
         Dim stream As FileStream = Nothing
 
         Try
-            stream = New FileStream(fileName, FileMode.Open)
+            stream = New FileStream(fileName, FileMode.Open, FileAccess.Read)
             Load(stream)
 
             ' The path is assigned only when it differs. Reloading or saving to the default
@@ -131,7 +132,9 @@ Public MustInherit Class SettingsBase
             Dim serializer As New XmlSerializer(Me.GetType())
             ' The values are copied into this instance rather than replacing it, so existing
             ' references to it stay valid.
-            CopyValues(DirectCast(serializer.Deserialize(stream), SettingsBase), Me)
+            Dim loaded As SettingsBase = DirectCast(serializer.Deserialize(stream), SettingsBase)
+            RemoveHandler AppDomain.CurrentDomain.ProcessExit, AddressOf loaded.ProcessExit
+            CopyValues(loaded, Me)
 
             ' The snapshot is taken after the copy, so HasChanges returns False right after a
             ' successful load.
@@ -220,6 +223,7 @@ Public MustInherit Class SettingsBase
                 OldSettings = Me.GetType().InvokeMember(
                    "", Reflection.BindingFlags.CreateInstance, Nothing,
                    Nothing, Nothing)
+                RemoveHandler AppDomain.CurrentDomain.ProcessExit, AddressOf DirectCast(OldSettings, SettingsBase).ProcessExit
             Catch
                 ' If no instance can be created, this reports changes, so AutoSave still
                 ' attempts a save.
