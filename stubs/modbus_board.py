@@ -30,6 +30,7 @@ import select
 import socketserver
 import struct
 import threading
+import time
 import tty
 
 ILLEGAL_FUNCTION, ILLEGAL_ADDRESS, ILLEGAL_VALUE = 1, 2, 3
@@ -196,8 +197,9 @@ class Board:
         raise ModbusException(ILLEGAL_FUNCTION)
 
 
-def serve_tcp(board, port):
-    """Modbus TCP on 127.0.0.1: each reply echoes the transaction id and goes out in one send."""
+def serve_tcp(board, port, split):
+    """Modbus TCP on 127.0.0.1: each reply echoes the transaction id and goes out in one send, or
+    with split in two, its first 9 bytes and 50 ms later the rest, as a slow link delivers it."""
 
     class Handler(socketserver.BaseRequestHandler):
         def handle(self):
@@ -209,7 +211,12 @@ def serve_tcp(board, port):
                 tid, _, length, unit = struct.unpack(">HHHB", head)
                 pdu = sock.recv(length - 1, 0x100)
                 reply = board.handle(pdu)
-                sock.sendall(struct.pack(">HHHB", tid, 0, len(reply) + 1, unit) + reply)
+                frame = struct.pack(">HHHB", tid, 0, len(reply) + 1, unit) + reply
+                if split:
+                    sock.sendall(frame[:9])
+                    time.sleep(0.05)
+                    frame = frame[9:]
+                sock.sendall(frame)
 
     class Server(socketserver.ThreadingTCPServer):
         allow_reuse_address = True
@@ -258,6 +265,7 @@ def main():
     p.add_argument("--port", type=int, default=15020, help="TCP port, at most 32767 (default 15020)")
     p.add_argument("--rtu", metavar="DEVICE", help="serve Modbus RTU on this serial device (a pty) instead of TCP")
     p.add_argument("--address", type=int, default=1, help="Modbus RTU slave address (default 1)")
+    p.add_argument("--split", action="store_true", help="send each TCP reply in two pieces")
     p.add_argument("--board", default=os.path.join(here, "DST4601.json"), help="board data file")
     args = p.parse_args()
     with open(args.board, encoding="utf-8") as f:
@@ -265,7 +273,7 @@ def main():
     if args.rtu:
         serve_rtu(board, args.rtu, args.address)
     else:
-        serve_tcp(board, args.port)
+        serve_tcp(board, args.port, args.split)
 
 
 if __name__ == "__main__":

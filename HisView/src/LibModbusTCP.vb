@@ -61,6 +61,7 @@ Public Class LibModbusTCP
         If Not Me.disposed Then
             Me.disposed = True
             If disposing Then
+                DisConnect()
                 theStringBuilder = Nothing
                 GC.SuppressFinalize(Me)
             End If
@@ -116,8 +117,8 @@ Public Class LibModbusTCP
             ' BUG Not resolve locale name (13/03/2013)
             Try
                 Dim hostEntry As IPHostEntry = System.Net.Dns.GetHostEntry(theServerNameOrIP)
-                ' Only the first address returned by DNS is used. No other address is tried.
-                theIPAddress = hostEntry.AddressList(0)
+                ' The first IPv4 address returned by DNS is used, as the socket is IPv4 only.
+                theIPAddress = Array.Find(hostEntry.AddressList, Function(a) a.AddressFamily = AddressFamily.InterNetwork)
             Catch ex1 As Exception
                 LibErrorLogToDiskNet2.Log(ex.Message & " - Unable to resolve Server Name", True, "")
                 Exit Function
@@ -226,19 +227,24 @@ Public Class LibModbusTCP
                 Return SendRequestModbusTCP
             End If
 
-            ' Even after a successful reconnect the request is not sent again. The call ends as
-            ' R_ERROR_TIMEOUT and the socket is closed.
-            SendRequestModbusTCP = EnumMessageErrors.R_ERROR_TIMEOUT
-            LibErrorLogToDiskNet2.Log(ex.Message & " - SendRequestModbusTCP: on send (3)", True, "")
-            theSocket.Close()
+            ' After a successful reconnect the request is sent once more.
+            Try
+                theSocket.Send(bMessageTx)
+            Catch ex3 As Exception
+                SendRequestModbusTCP = EnumMessageErrors.R_ERROR_TIMEOUT
+                LibErrorLogToDiskNet2.Log(ex3.Message & " - SendRequestModbusTCP: on send (3)", True, "")
+                theSocket.Close()
 
-            Return SendRequestModbusTCP
+                Return SendRequestModbusTCP
+            End Try
 
         End Try
 
         Dim dtStart As Date
         dtStart = Date.Now
         Dim bMessageRx() As Byte
+        Dim bFrameRx() As Byte = New Byte() {}
+        Dim iFrameLen As Integer
         ' Polls until TimeOut ms have passed, the socket drops, a complete reply arrives, or the
         ' communication flag is cleared. Without a complete reply the result stays
         ' R_ERROR_NO_RESPONSE_DEVICE.
@@ -294,10 +300,12 @@ Public Class LibModbusTCP
             ' Available now holds the count from Receive. Zero means nothing was read in this
             ' pass.
             If Available > 0 Then
-                ReDim TheRxMsg(0 To bMessageRx.GetUpperBound(0))
+                iFrameLen = bFrameRx.Length
+                ReDim Preserve bFrameRx(0 To iFrameLen + Available - 1)
+                Array.Copy(bMessageRx, 0, bFrameRx, iFrameLen, Available)
                 ' The caller's array is replaced by the received array, so its length becomes the
-                ' number of bytes received.
-                TheRxMsg = bMessageRx
+                ' number of bytes received so far.
+                TheRxMsg = bFrameRx
 
                 ' The header and exception checks run only once the MBAP length says the frame is
                 ' complete.
@@ -563,6 +571,7 @@ Public Class LibModbusTCP
 
         Catch ex As Exception
             LibErrorLogToDiskNet2.Log(ex.Message & " - ElabReadInputRegisters", True, "")
+            Return False
         End Try
         ElabReadInputRegisters = True
     End Function
@@ -651,6 +660,7 @@ Public Class LibModbusTCP
 
         Catch ex As Exception
             LibErrorLogToDiskNet2.Log(ex.Message & " - ElabReadHoldingRegisters", True, "")
+            Return False
         End Try
         ElabReadHoldingRegisters = True
     End Function

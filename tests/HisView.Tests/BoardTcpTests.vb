@@ -12,13 +12,13 @@ Public Class BoardStandIn
         Me.New("DST4601.json", Port)
     End Sub
 
-    Protected Sub New(boardFile As String, tcpPort As Integer)
+    Protected Sub New(boardFile As String, tcpPort As Integer, Optional options As String = "")
         Dim dir As String = Path.GetDirectoryName(GetType(BoardStandIn).Assembly.Location)
         Do Until File.Exists(Path.Combine(dir, "stubs", "modbus_board.py"))
             dir = Path.GetDirectoryName(dir)
         Loop
         Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(dir, "stubs", "modbus_board.py") & """ --port " & tcpPort &
-                                        " --board """ & Path.Combine(dir, "stubs", boardFile) & """") With {
+                                        " --board """ & Path.Combine(dir, "stubs", boardFile) & """ " & options) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         proc = Process.Start(psi)
         proc.StandardOutput.ReadLine()      ' one line once it listens
@@ -27,6 +27,18 @@ Public Class BoardStandIn
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill()
         proc.WaitForExit()
+    End Sub
+
+End Class
+
+''' <summary>The DST4601 stand-in sending each reply in two pieces.</summary>
+Public Class SplitBoardStandIn
+    Inherits BoardStandIn
+
+    Public Shadows Const Port As Integer = 15021
+
+    Public Sub New()
+        MyBase.New("DST4601.json", Port, "--split")
     End Sub
 
 End Class
@@ -145,6 +157,19 @@ Public Class BoardTcpTests
             Disconnect()
             LanguageSettingsTests.ChooseLanguage(Function(f) f.Lang2_ToolStripMenuItem)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Connect_RepliesInTwoPieces_IdentifiesTheBoard()
+        ShowMain()
+        Using New SplitBoardStandIn()
+            Try
+                Connect(SplitBoardStandIn.Port)
+                Assert.Equal(Serial, Run(Function() Main.txtIdCode.Text))
+            Finally
+                Disconnect()
+            End Try
+        End Using
     End Sub
 
     <Fact>
