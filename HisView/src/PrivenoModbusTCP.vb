@@ -39,6 +39,8 @@ Public Class PrivenoModbusTCP
 			
 			theStringBuilder = Nothing
 			
+			DisConnect()
+			
 			System.GC.SuppressFinalize(Me)
 		End If
 	End Sub
@@ -83,7 +85,7 @@ Public Class PrivenoModbusTCP
         DisConnect()
 
         Try
-            ' The socket is IPv4 only, so a name that resolves first to an IPv6 address cannot be
+            ' The socket is IPv4 only, so a name that resolves only to IPv6 addresses cannot be
             ' reached.
             theSocket = New System.Net.Sockets.Socket(System.Net.Sockets.AddressFamily.InterNetwork, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
         Catch theEx As Exception
@@ -97,9 +99,14 @@ Public Class PrivenoModbusTCP
             'Attempt to get the IP Address from Host Name
             Try
                 theHostEntry = Dns.GetHostEntry(theServerNameOrIP)
-                ' A host name is resolved and its first address is used. IP text is tried first,
+                ' A host name is resolved and its first IPv4 address is used. IP text is tried first,
                 ' so it needs no DNS lookup.
-                theIPAddress = theHostEntry.AddressList(0)
+                For Each theAddr As IPAddress In theHostEntry.AddressList
+                    If theAddr.AddressFamily = AddressFamily.InterNetwork Then
+                        theIPAddress = theAddr
+                        Exit For
+                    End If
+                Next
             Catch
                 Call PrivenoErrorLogToDiskNet2.Log(theEx.Message & " - Unable to resolve Server Name", True)
                 Exit Function
@@ -212,10 +219,18 @@ Public Class PrivenoModbusTCP
                     Call PrivenoErrorLogToDiskNet2.Log(theEx.Message & " - SendRequestModbusTCP: on send", True)
                     Exit Function
                 End If
+                Try
+                    theSocket.Send(myByteArray)
+                Catch theSendEx As Exception
+                    SendRequestModbusTCP = EnumMessageErrors.R_ERROR_TIMEOUT
+                    Call PrivenoErrorLogToDiskNet2.Log(theSendEx.Message & " - SendRequestModbusTCP: on send", True)
+                    Exit Function
+                End Try
             End If
         End Try
 
         Dim theEndTime As DateTime
+        Dim theRxBuffer() As Byte = New Byte() {}
         theEndTime = System.DateTime.Now
 
         ' theEndTime is taken once, after the send, so theTimeOut is the wait for the reply in
@@ -263,8 +278,9 @@ Public Class PrivenoModbusTCP
 
             If (iAvailebytes > 0) Then 'ok ci sono caratteri in ingresso
 
-                ReDim TheRxMsg(BtmessageRx.GetUpperBound(0))
-                TheRxMsg = BtmessageRx
+                ReDim Preserve theRxBuffer(theRxBuffer.Length + iAvailebytes - 1)
+                Array.Copy(BtmessageRx, 0, theRxBuffer, theRxBuffer.Length - iAvailebytes, iAvailebytes)
+                TheRxMsg = theRxBuffer
 
                 If CheckResponseComplete(TheRxMsg) <> EnumRxStatus.RX_COMPLETE Then
                     Continue Do    'It doesn’t manage the whole transmission the reading transmission must be resumed
@@ -489,6 +505,7 @@ Public Class PrivenoModbusTCP
         Catch exc
 
             PrivenoErrorLogToDiskNet2.Log(exc.Message & " - ElabReadInputRegisters",True)
+            Exit Function
 
         End Try
 
@@ -558,6 +575,7 @@ Public Class PrivenoModbusTCP
         Catch exc
 
             PrivenoErrorLogToDiskNet2.Log(exc.Message & " - ElabReadHoldingRegisters",True)
+            Exit Function
 
         End Try
 
