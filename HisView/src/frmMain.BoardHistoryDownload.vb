@@ -826,6 +826,8 @@ Partial Public Class frmMain
                                                     p_iRowData = p_iRowData + 1
                                                     Me.txt_N_SlowAnalog_New.Text = p_iRowData.ToString
 
+                                                    lngLast_N_SlowAnalog_Stored = lngRecTimestamp
+
                                                 Else
                                                     If Me.RB_Dn_Only_New.Checked Then
                                                         ' this for loop seems to work only if the record you are going to download is greater than the last record of the local file... it means OK because we save using the circular buffer and each time the pointer is positioned to the first record ( 1 ) that is the most recent on the file so only in this case the iteration function works well.
@@ -1267,9 +1269,10 @@ Partial Public Class frmMain
 
             Catch except As Exception
                 ' Any exception ends the download here and is logged; the function then returns
-                ' whatever p_blnDownload_Success held at that point.
+                ' False.
                 Call LibErrorLogToDiskNet2.Log(except.Message & "- " & _
                                       "Modbus_Download_Board_History - general", True, "")
+                p_blnDownload_Success = False
             End Try
 
             Return p_blnDownload_Success
