@@ -583,7 +583,7 @@ Partial Public Class frmMain
 
                 ' The extension is lower-cased first, so ".TXT" and ".Ini" are accepted too.
                 If strExtension = ".ini" Or strExtension = ".txt" Then
-                    Dim r As New System.IO.StreamReader(strFileName)
+                    Using r As New System.IO.StreamReader(strFileName)
                     Dim strLine As String
 
                     Dim intVciLus As Integer
@@ -649,6 +649,7 @@ Partial Public Class frmMain
                         End If
                     Loop
                     r.Close()
+                    End Using
                 End If
             End If
 
@@ -792,7 +793,11 @@ Partial Public Class frmMain
                     If i32_ValToConv >= SS_UNAV_1 And i32_ValToConv <= SS_UNAV_2 Then
                         str_ConvVal = "-"
                     Else
-                        dbl_val = CDbl(i32_ValToConv) / 128
+                        dbl_val = CDbl(i32_ValToConv)
+                        If dbl_val >= &H8000 Then
+                            dbl_val = dbl_val - &H10000
+                        End If
+                        dbl_val = dbl_val / 128
                         str_ConvVal = Format(dbl_val, str_Format)
                     End If
 
