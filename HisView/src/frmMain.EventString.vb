@@ -359,6 +359,7 @@ Partial Public Class frmMain
             If IdentiBoard.iHistory_Type = EnumHistoryType.HT_MC100 Then
 
                 For intAlarm = 0 To 3
+                    ALstringStr(intAlarm) = String.Empty
                     For intBit = 0 To 15
                         ' MC100 numbers alarm bits 1 to 64 across the four words. Word 2, bit 3
                         ' gives 2 * 16 + 3 + 1 = 36.
@@ -368,6 +369,10 @@ Partial Public Class frmMain
                             End If
                             intDev = (intAlarm * 16) + intBit + 1
                             ALBitStatus = ALBitStatus & Format(intDev, "")
+                            If ALstringStr(intAlarm) <> String.Empty Then
+                                ALstringStr(intAlarm) &= ", "
+                            End If
+                            ALstringStr(intAlarm) &= intDev.ToString
                         End If
                     Next intBit
                 Next intAlarm
