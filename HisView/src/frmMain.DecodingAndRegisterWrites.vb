@@ -90,7 +90,7 @@ Partial Public Class frmMain
                 GoTo exit_function
             End If
         End If
-        Dim strReader As StreamReader
+        Dim strReader As StreamReader = Nothing
 
         Dim bFindLine As Boolean
         Try
@@ -186,6 +186,8 @@ Partial Public Class frmMain
             strReader.Close()
         Catch Ex As Exception
             Log(Ex.Message & " RetrieveEventDescription - The file could not be read")
+        Finally
+            If strReader IsNot Nothing Then strReader.Close()
         End Try
         RetrieveEventDescription = strLang
 exit_function:
