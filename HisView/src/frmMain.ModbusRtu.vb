@@ -737,7 +737,7 @@ Exit_Function:
                                                 While iRemainingRowsToParse > 0
                                                     If iSerialRxCnt >= iTemp + inxStartMessage + 1 Then
                                                         Dim inxTo As Integer
-                                                        inxTo = 2 + bySerialRxMsg(iTemp)
+                                                        inxTo = 2 + bySerialRxMsg(inxStartMessage + iTemp)
                                                         iTemp = iTemp + inxTo
                                                         iRemainingRowsToParse = iRemainingRowsToParse - 1
                                                         iCountOfBytes = iCountOfBytes + inxTo
