@@ -236,6 +236,7 @@ Partial Public Class frmMain
 
             End If
             If blnUseDefaultBoard Then
+                Dim myFile1 As System.IO.StreamReader = Nothing
                 Try
                     Dim ActLine As String
                     Dim k As Integer
@@ -246,7 +247,7 @@ Partial Public Class frmMain
                     Dim strSepvir As String = ","
                     Dim arr_sepvir() As Char = strSepvir.ToCharArray()
 
-                    Dim myFile1 As New System.IO.StreamReader(srtFileIdentiBoardFullName)
+                    myFile1 = New System.IO.StreamReader(srtFileIdentiBoardFullName)
                     Do
                         ActLine = myFile1.ReadLine()
                         If Not (ActLine Is Nothing) Then
@@ -397,6 +398,7 @@ Partial Public Class frmMain
                     myFile1.Close()
                 Catch ex As Exception
                     LibErrorLogToDiskNet2.Log(ex.Message & "- Identification_Board - Searching in file ", True, "")
+                    If myFile1 IsNot Nothing Then myFile1.Close()
                 End Try
             Else
                 ' ------------------- HARD SETTINGS --------- WITHOUT CONFG FILE-------------
