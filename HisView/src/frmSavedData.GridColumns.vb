@@ -73,7 +73,7 @@ Partial Public Class frmSavedData
                 err = ReadArchiveConfFromFile(myFile, arr_Columns_log)
                 ' If the read fails or returns no columns, the grid is left with no columns, but
                 ' its tab has already been added and stays shown.
-                If err = EnumMessageErrors.R_ERROR_NONE And arr_Columns_log.Length() > 0 Then
+                If err = EnumMessageErrors.R_ERROR_NONE AndAlso arr_Columns_log.Length() > 0 Then
                     LoadConfigurableGrid(arr_Columns_log, dict_descr, DataGrid_Events)
                 End If
 
@@ -84,14 +84,13 @@ Partial Public Class frmSavedData
                 err = ReadArchiveConfFromFile(myFile, arr_Columns_log)
                 ' The same description dictionary as the Events grid is used, so a column number
                 ' has the same description in every grid.
-                If err = EnumMessageErrors.R_ERROR_NONE And arr_Columns_log.Length() > 0 Then
+                If err = EnumMessageErrors.R_ERROR_NONE AndAlso arr_Columns_log.Length() > 0 Then
                     LoadConfigurableGrid(arr_Columns_log, dict_descr, DataGrid_Analog_Fast)
                 End If
 
                 ' The pretrigger step has its own Try, so a failure here is logged with the model
                 ' name, while the Events and Fast grids already built are kept and Load_Board
-                ' still runs. Failures in the two reads above are not caught locally and skip
-                ' Load_Board.
+                ' still runs.
                 Try
                     'Load Pretrigger data
                     myFile = Path.Combine(strDataFolder, ListBox_Boards.Items(iSelectedBoard).ToString)
@@ -108,7 +107,7 @@ Partial Public Class frmSavedData
 
                         arr_Columns_log = Nothing
                         err = ReadArchiveConfFromFile(myFile, arr_Columns_log)
-                        If err = EnumMessageErrors.R_ERROR_NONE And arr_Columns_log.Length() > 0 Then
+                        If err = EnumMessageErrors.R_ERROR_NONE AndAlso arr_Columns_log.Length() > 0 Then
                             LoadConfigurableGrid(arr_Columns_log, dict_descr, DataGrid_Analog_Slow)
                             ' This is set only after the grid has columns, so a pretrigger tab
                             ' with no columns still leaves bln_PreTrigger False.

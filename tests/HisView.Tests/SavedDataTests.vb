@@ -132,6 +132,20 @@ Public Class SavedDataTests
     End Sub
 
     <Fact>
+    Public Sub Load_ConfigurableBoardWithoutEventsFile_StillShowsItsFastAnalogs()
+        Dim dir As String = BoardDir("MC400_0043")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        File.WriteAllLines(Path.Combine(dir, "An_Fast.txt"), {"0" & vbTab & "1" & vbTab & "20", Days(2).ToString() & vbTab & "18" & vbTab & "50.0 Hz" & vbTab})
+        Dim f As frmSavedData = OpenBoard("MC400_0043")
+        Try
+            Assert.Equal({"50.0 Hz"}, Cells(f.DataGrid_Analog_Fast, 2))
+        Finally
+            Close(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Notes_EditedAndSaved_WriteNotesTxt()
         Dim dir As String = MakeBoard("DST4601_T200")
         Dim f As frmSavedData = OpenBoard("DST4601_T200")
