@@ -122,7 +122,7 @@ Partial Public Class frmSavedData
             theGrid.Rows.Clear()
             If File.Exists(strCompleteFileName) Then
 
-                Dim sr As StreamReader = New StreamReader(strCompleteFileName)
+                Using sr As StreamReader = New StreamReader(strCompleteFileName)
                 If blnWithFilter Then
                     'Calculate FROM and TO TimeStamp of filter.
                     'First COMPONENT of filter.
@@ -231,6 +231,7 @@ Partial Public Class frmSavedData
 
                             ' A numeric value is compared straight against the packed bounds, so
                             ' it must use the same bit layout.
+                            u32_LineValue = -1
                             If IsNumeric(strThirdVal) Then
                                 'Third component is already represented as a number.
                                 u32_LineValue = CLng(strThirdVal)
@@ -281,7 +282,7 @@ Partial Public Class frmSavedData
                     End If
 
                 Loop Until line Is Nothing
-                sr.Close()
+                End Using
 
                 ' The loaded grid gets the "Event" label and the linked grid gets "View Analog
                 ' Data" in column 0 of every pair whose column-1 timestamps are equal. Rows whose
@@ -644,7 +645,7 @@ Partial Public Class frmSavedData
         Try
             If File.Exists(strCompleteFileName) Then
 
-                Dim sr As StreamReader = New StreamReader(strCompleteFileName)
+                Using sr As StreamReader = New StreamReader(strCompleteFileName)
 
                 'first row contains processing status 
                 Dim line As String = sr.ReadLine
@@ -667,7 +668,7 @@ Partial Public Class frmSavedData
                     Exit Try
                 End If
 
-                sr.Close()
+                End Using
             Else
                 Call LibErrorLogToDiskNet2.Log("File " & strCompleteFileName & " Not Found.", False, "")
                 errRet = EnumMessageErrors.R_ERROR_GENERIC
