@@ -63,8 +63,11 @@ Public Class PrivenoErrorLogToDiskNet
       Catch ex As Exception
         Throw New ApplicationException("Cannot write to error file '" & ErrorFileName & "'")
       Finally
-        .Flush()
-        .Close()
+        Try
+          .Flush()
+        Finally
+          .Close()
+        End Try
       End Try
 
     End With
