@@ -75,7 +75,6 @@ Public Class PrivenoErrorLogToDiskNet2
                     Finally
                         ' This runs even when WriteLine throws, so the file is closed before the
                         ' exception leaves.
-                        ReportStream.Flush()
                         ReportStream.Close()
                         ReportStream = Nothing
                     End Try

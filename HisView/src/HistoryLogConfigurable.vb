@@ -1184,7 +1184,6 @@ Public Class HistoryLogConfigurable
             ' Closes the log on every exit, including exceptions and the early return from the
             ' field loop.
             If Not bp.logFile Is Nothing Then
-                bp.logFile.Flush()
                 bp.logFile.Close()
                 bp.logFile = Nothing
             End If

@@ -118,9 +118,8 @@ namespace LibErrorLoggerNet2
               }
             finally
               {
-              // Flush and Close run even when the write fails, so the file handle is always
+              // Close flushes and runs even when the write fails, so the file handle is always
               // released.
-              myFile.Flush();
               myFile.Close();
               }
             }

@@ -411,7 +411,6 @@ namespace clsLanguages
                 {
                     if (foutput != null)
                     {
-                        foutput.Flush();
                         foutput.Close();
                     }
                     foutput = null;

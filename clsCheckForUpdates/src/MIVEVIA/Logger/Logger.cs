@@ -132,7 +132,6 @@ namespace MIVEVIA.Logger
                 }
                 finally
                 {
-                    w.Flush();
                     w.Close();
                     w = null;
                 }
