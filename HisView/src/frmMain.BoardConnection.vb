@@ -648,7 +648,6 @@ Partial Public Class frmMain
                             End If
                         End If
                     Loop
-                    r.Close()
                     End Using
                 End If
             End If

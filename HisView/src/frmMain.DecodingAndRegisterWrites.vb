@@ -183,7 +183,6 @@ Partial Public Class frmMain
                 iAlarmIndex = iKeyValue
                 iFlagConfigurable = 2
             End If
-            strReader.Close()
         Catch Ex As Exception
             Log(Ex.Message & " RetrieveEventDescription - The file could not be read")
         Finally
