@@ -244,7 +244,6 @@ Public Class LibModbusTCP
         dtStart = Date.Now
         Dim bMessageRx() As Byte
         Dim bFrameRx() As Byte = New Byte() {}
-        Dim iFrameLen As Integer
         ' Polls until TimeOut ms have passed, the socket drops, a complete reply arrives, or the
         ' communication flag is cleared. Without a complete reply the result stays
         ' R_ERROR_NO_RESPONSE_DEVICE.
@@ -300,9 +299,8 @@ Public Class LibModbusTCP
             ' Available now holds the count from Receive. Zero means nothing was read in this
             ' pass.
             If Available > 0 Then
-                iFrameLen = bFrameRx.Length
-                ReDim Preserve bFrameRx(0 To iFrameLen + Available - 1)
-                Array.Copy(bMessageRx, 0, bFrameRx, iFrameLen, Available)
+                ReDim Preserve bFrameRx(0 To bFrameRx.Length + Available - 1)
+                Array.Copy(bMessageRx, 0, bFrameRx, bFrameRx.Length - Available, Available)
                 ' The caller's array is replaced by the received array, so its length becomes the
                 ' number of bytes received so far.
                 TheRxMsg = bFrameRx

@@ -101,12 +101,7 @@ Public Class PrivenoModbusTCP
                 theHostEntry = Dns.GetHostEntry(theServerNameOrIP)
                 ' A host name is resolved and its first IPv4 address is used. IP text is tried first,
                 ' so it needs no DNS lookup.
-                For Each theAddr As IPAddress In theHostEntry.AddressList
-                    If theAddr.AddressFamily = AddressFamily.InterNetwork Then
-                        theIPAddress = theAddr
-                        Exit For
-                    End If
-                Next
+                theIPAddress = Array.Find(theHostEntry.AddressList, Function(a) a.AddressFamily = AddressFamily.InterNetwork)
             Catch
                 Call PrivenoErrorLogToDiskNet2.Log(theEx.Message & " - Unable to resolve Server Name", True)
                 Exit Function

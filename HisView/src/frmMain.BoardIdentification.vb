@@ -395,9 +395,9 @@ Partial Public Class frmMain
                             Exit Do
                         End If
                     Loop
-                    myFile1.Close()
                 Catch ex As Exception
                     LibErrorLogToDiskNet2.Log(ex.Message & "- Identification_Board - Searching in file ", True, "")
+                Finally
                     If myFile1 IsNot Nothing Then myFile1.Close()
                 End Try
             Else
