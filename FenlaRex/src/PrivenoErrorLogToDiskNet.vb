@@ -63,11 +63,7 @@ Public Class PrivenoErrorLogToDiskNet
       Catch ex As Exception
         Throw New ApplicationException("Cannot write to error file '" & ErrorFileName & "'")
       Finally
-        Try
-          .Flush()
-        Finally
-          .Close()
-        End Try
+        .Close()
       End Try
 
     End With
