@@ -269,8 +269,9 @@ Partial Public Class frmSavedData
     End Sub
 
     ''' <summary>
-    ''' Returns False for null, empty, or any character that is invalid in a file name. An exception
-    ''' is logged and also gives False.
+    ''' Returns False for null, empty, any character that is invalid in a file name, or a name of
+    ''' dots and spaces only, which names the folder itself or its parent. An exception is logged
+    ''' and also gives False.
     ''' </summary>
     Public Shared Function FileOrFolderNameIsOk(strFileNameOrFolder As String) As Boolean
         Dim bIsOk As Boolean = False
@@ -282,7 +283,7 @@ Partial Public Class frmSavedData
                         Return bIsOk
                     End If
                 Next
-                bIsOk = True
+                bIsOk = strFileNameOrFolder.Trim("."c, " "c) <> String.Empty
             End If
         Catch ex As Exception
             LibErrorLogToDiskNet2.Log(ex.Message & "FileOrFolderNameIsOk", True)

@@ -296,6 +296,8 @@ Public Class SavedDataTests
                 Assert.Equal(File.ReadAllBytes(Path.Combine(dir, n)), File.ReadAllBytes(Path.Combine(copy, n)))
             Next
             Assert.Equal("DST4601_T701", Run(Function() CStr(f.ListBox_Boards.SelectedItem)))
+            ' Dots alone name the data folder or its parent, which an overwrite would delete.
+            Assert.False(frmSavedData.FileOrFolderNameIsOk(".."))
         Finally
             Close(f)
         End Try
