@@ -33,7 +33,7 @@ import threading
 import time
 import tty
 
-ILLEGAL_FUNCTION, ILLEGAL_ADDRESS, ILLEGAL_VALUE = 1, 2, 3
+ILLEGAL_FUNCTION, ILLEGAL_ADDRESS, ILLEGAL_VALUE, BUSY = 1, 2, 3, 6
 
 
 class ModbusException(Exception):
@@ -56,7 +56,7 @@ def text_words(text, count):
 
 
 class Board:
-    def __init__(self, data):
+    def __init__(self, data, busy=0):
         self.device_id = [s.encode("latin-1") for s in data["device_id"]]
         self.slave_id = bytes(data["slave_id"])
         self.tables = {"holding": {}, "input": {}}
@@ -88,6 +88,8 @@ class Board:
                 self.tables["holding"].setdefault(conf[name]["select"], 0)
                 self.selected_areas.append((conf[name]["select"], conf[name]["first"], words))
         self.alarm_index = 0
+        self.record_select = conf.get("record", {}).get("select")
+        self.busy = busy  # record reads still to answer busy
         self.lock = threading.Lock()
 
     def selected_record(self, area):
@@ -182,6 +184,9 @@ class Board:
             return d[:4]
         if fn == 0x17:  # the write is done before the read
             raddr, rcount, waddr, wcount = struct.unpack(">HHHH", d[:8])
+            if waddr + 1 == self.record_select and self.busy > 0:
+                self.busy -= 1
+                raise ModbusException(BUSY)
             self.write(waddr + 1, list(struct.unpack(">%dH" % wcount, d[9:9 + 2 * wcount])))
             words = self.read("holding", raddr + 1, rcount)
             return struct.pack(">B%dH" % rcount, 2 * rcount, *words)
@@ -266,10 +271,11 @@ def main():
     p.add_argument("--rtu", metavar="DEVICE", help="serve Modbus RTU on this serial device (a pty) instead of TCP")
     p.add_argument("--address", type=int, default=1, help="Modbus RTU slave address (default 1)")
     p.add_argument("--split", action="store_true", help="send each TCP reply in two pieces")
+    p.add_argument("--busy", type=int, default=0, help="answer the first N configurable record reads busy")
     p.add_argument("--board", default=os.path.join(here, "DST4601.json"), help="board data file")
     args = p.parse_args()
     with open(args.board, encoding="utf-8") as f:
-        board = Board(json.load(f))
+        board = Board(json.load(f), args.busy)
     if args.rtu:
         serve_rtu(board, args.rtu, args.address)
     else:

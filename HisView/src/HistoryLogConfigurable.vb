@@ -1122,7 +1122,7 @@ Public Class HistoryLogConfigurable
 
                 ' When the last attempt failed, EnMsgErr is not R_ERROR_NONE and the file write
                 ' below is skipped. Records read so far then stay in the grid only.
-                If try_idx > N_TRY Then
+                If EnMsgErr <> EnumMessageErrors.R_ERROR_NONE Then
                     Exit For
                 End If
 

@@ -10,6 +10,18 @@ Public Class MC400StandIn
 
 End Class
 
+''' <summary>The MC400 stand-in answering the first three record reads busy.</summary>
+Public Class BusyMC400StandIn
+    Inherits BoardStandIn
+
+    Public Shadows Const Port As Integer = 15041
+
+    Public Sub New()
+        MyBase.New("MC400.json", Port, "--busy 3")
+    End Sub
+
+End Class
+
 ''' <summary>
 ''' A board of configurableBoard.ini downloaded through HistoryLogConfigurable: each archive's field
 ''' codes come from the board, their decoding from the shipped MC400_*.txt files.
@@ -63,6 +75,22 @@ Public Class ConfigurableBoardTests
         Assert.DoesNotContain("at HisView.", BoardTcpTests.NewLog(logBefore))
         ' The board files are closed after use, so an update can replace them.
         TestEnv.Prepare()
+    End Sub
+
+    <Fact>
+    Public Sub Download_RecordReadOnlyAtTheLastTry_TheOlderRecordsAreSavedToo()
+        BoardTcpTests.ShowMain()
+        Dim folder As String = Path.Combine(TestEnv.DataFolder, "Data", "MC400_" & Serial)
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Using New BusyMC400StandIn()
+            Try
+                BoardTcpTests.Connect(BusyMC400StandIn.Port)
+                BoardTcpTests.Download(True)
+                Assert.Equal(6, File.ReadAllLines(Path.Combine(folder, "Events.txt")).Length)
+            Finally
+                BoardTcpTests.Disconnect()
+            End Try
+        End Using
     End Sub
 
     <Fact>
