@@ -322,6 +322,10 @@ Partial Public Class frmSavedData
     Public Function CompressFile(strDir As String, strRelativePath As String, zipStream As GZipStream) As Boolean
         Dim bCompressed As Boolean = False
         Try
+            ' The content is read first, so a file that cannot be read writes no part of its
+            ' entry.
+            Dim bytes As Byte() = File.ReadAllBytes(Path.Combine(strDir, strRelativePath))
+
             'Compress file name
             Dim lenString As Int32 = strRelativePath.Length
             ' ASCII encoding gives exactly one byte per character, so the character count written
@@ -331,7 +335,6 @@ Partial Public Class frmSavedData
             zipStream.Write(pathBytes, 0, pathBytes.Length)
 
             'Compress file content
-            Dim bytes As Byte() = File.ReadAllBytes(Path.Combine(strDir, strRelativePath))
             lenString = bytes.Length
             zipStream.Write(BitConverter.GetBytes(lenString), 0, 4)
             zipStream.Write(bytes, 0, bytes.Length)
@@ -364,6 +367,20 @@ Partial Public Class frmSavedData
     End Function
 
     ''' <summary>
+    ''' Reads count bytes into the start of buffer, or fewer where the stream ends first, and
+    ''' returns the number read. One Read may return fewer bytes than asked for.
+    ''' </summary>
+    Private Shared Function ReadFully(zipStream As GZipStream, buffer As Byte(), count As Integer) As Integer
+        Dim n32Read As Integer = 0
+        Dim n32Last As Integer
+        Do
+            n32Last = zipStream.Read(buffer, n32Read, count - n32Read)
+            n32Read += n32Last
+        Loop While n32Last > 0 AndAlso n32Read < count
+        Return n32Read
+    End Function
+
+    ''' <summary>
     ''' Reads one entry written by CompressFile and returns True only when a file was written.
     ''' DecompressToDirectory counts files until the first False.
     ''' </summary>
@@ -372,7 +389,7 @@ Partial Public Class frmSavedData
         Try
             'Read the file name length
             Dim bytesToDecompress = New Byte(4) {}
-            Dim n32BytesRead As Integer = zipStream.Read(bytesToDecompress, 0, 4)
+            Dim n32BytesRead As Integer = ReadFully(zipStream, bytesToDecompress, 4)
             ' A short read marks the end of the stream and is the normal way the loop in
             ' DecompressToDirectory stops.
             If n32BytesRead < 4 Then
@@ -393,7 +410,7 @@ Partial Public Class frmSavedData
             Dim strRelativePath = sb.ToString()
 
             'Read the file content length
-            zipStream.Read(bytesToDecompress, 0, 4)
+            ReadFully(zipStream, bytesToDecompress, 4)
             Dim n32ContentSize As Int32 = BitConverter.ToInt32(bytesToDecompress, 0)
 
             ' A negative content length writes nothing and returns False, which ends the loop in
@@ -401,7 +418,7 @@ Partial Public Class frmSavedData
             If n32ContentSize >= 0 Then
                 ' Refill the bytes array to handle the varying file sizes
                 ReDim bytesToDecompress(0 To n32ContentSize)
-                zipStream.Read(bytesToDecompress, 0, n32ContentSize)
+                ReadFully(zipStream, bytesToDecompress, n32ContentSize)
 
                 ' Create the full path from the combined folder and filename
                 Dim strBaseFull As String = Path.GetFullPath(strDir)

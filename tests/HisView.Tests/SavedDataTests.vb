@@ -304,6 +304,24 @@ Public Class SavedDataTests
     End Sub
 
     <Fact>
+    Public Sub GzExport_AFileThatCannotBeRead_IsLeftOut_TheOthersImportWhole()
+        Dim dir As String = MakeBoard("DST4601_T710")
+        Dim copy As String = BoardDir("DST4601_T711")
+        If Directory.Exists(copy) Then Directory.Delete(copy, True)
+        Dim gz As String = Path.Combine(TestEnv.DataFolder, "Out", "t710.gz")
+        Directory.CreateDirectory(Path.GetDirectoryName(gz))
+        Dim f As frmSavedData = Run(Function() New frmSavedData())
+        Using New FileStream(Path.Combine(dir, "An_Fast.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
+            Assert.Equal(6, f.CompressDirectory(New DirectoryInfo(dir), gz))
+        End Using
+        Assert.Equal(6, f.DecompressToDirectory(gz, copy))
+        For Each n As String In Directory.GetFiles(dir).Select(Function(x) Path.GetFileName(x)).Where(Function(x) x <> "An_Fast.txt")
+            Assert.Equal(File.ReadAllBytes(Path.Combine(dir, n)), File.ReadAllBytes(Path.Combine(copy, n)))
+        Next
+        Run(Sub() f.Dispose())
+    End Sub
+
+    <Fact>
     Public Sub Delete_SelectedFolder_IsGoneFromDiskAndList()
         Dim dir As String = MakeBoard("DST4601_T800")
         MakeBoard("DST4601_T801")
