@@ -818,10 +818,9 @@ Public Class HistoryLogConfigurable
                                                         'EVENTO TIPO - N
                                                         identificativoTesto = "K"
                                                         identificativoNum = CStr(subSet - 6000)
-                                                        ' Request_Alarm_Descr also assigns the shared
-                                                        ' EnMsgErr. Its return value is ignored here, and
-                                                        ' the description is whatever that call left in
-                                                        ' identificativoCampion.
+                                                        ' The return value of Request_Alarm_Descr is
+                                                        ' ignored here: the description is whatever that
+                                                        ' call left in identificativoCampion.
                                                         Me.Request_Alarm_Descr((subSet - 6000), identificativoCampion)
 
                                                     Case 5000 To 6000  ' EventeA
@@ -1160,10 +1159,10 @@ Public Class HistoryLogConfigurable
 
                 ' The recursive pass runs inside this Try with the log file still open, and
                 ' appends to it. The pass that ends without a recall closes the file, and this
-                ' Finally then finds it Nothing. The recursion's return value is not used.
+                ' Finally then finds it Nothing. The recursion's result becomes this pass's result.
                 If flagRichiamaFunzione Then
                     i32_Num_BoardDownload += 1
-                    Download_Board_History(writeRegistersValue, dataGrid_Obj, recCount, i16RecordDataFormat)
+                    result = Download_Board_History(writeRegistersValue, dataGrid_Obj, recCount, i16RecordDataFormat)
                 Else
                     bp.logFile.Flush()
                     bp.logFile.Close()
@@ -1573,7 +1572,7 @@ Public Class HistoryLogConfigurable
     ''' <para>Utilizza <c>Me.boardParameter(ALARMQuantitytoRead)</c>.</para>
     ''' <para>Utilizza <c>Me.boardParameter(ALARMWriteStartingAddress)</c>.</para>
     ''' <para>Utilizza <c>Me.boardParameter(ALARMQuantitytoWrite)</c>.</para>
-    ''' <para>Utilizza la variabile membro <c>Me.EnMsgErr</c>.</para>
+    ''' <para>Utilizza una variabile locale <c>EnMsgErr</c>, non la variabile membro.</para>
     ''' </remarks>
     ''' <comment>Creato 2015-05-07</comment>
     Public Function Request_Alarm_Descr(ByVal alarmIndex As Integer, _
@@ -1585,6 +1584,9 @@ Public Class HistoryLogConfigurable
         Dim AlarmPageNameLen As Integer
 
         Dim ReadNumberOfRegisters As Integer
+        ' Local, so a failed request does not reach the member EnMsgErr that the record loop of
+        ' Download_Board_History tests after the record's fields.
+        Dim EnMsgErr As EnumMessageErrors
 
         Try
 
