@@ -1694,8 +1694,9 @@ Public Class HistoryLogConfigurable
 
                     If EnMsgErr = EnumMessageErrors.R_ERROR_NONE Then
 
-                        ' The flags word is taken from the first register read.
-                        alarm32bit = Response(0)
+                        ' The flags word sits at its distance from the first register read: the
+                        ' first word, unless the text start comes before it.
+                        alarm32bit = Response(Alarm_FlagReg - numOFRegisterFirstRegister)
                         Me.Dict_AlarmFlag.Add(alarmIndex, alarm32bit)
 
                         Dim configText As Integer = alarm32bit And Me.BIT_ALARM_FLAG_AWD_CONFIG_TEXT
@@ -2199,7 +2200,7 @@ Public Class HistoryLogConfigurable
     ''' <summary>
     ''' Each register holds two characters, low byte first: &amp;H4241 reads "AB"; a zero byte (the
     ''' padding of a text of odd length) adds nothing. Reading stops at the first zero register or the
-    ''' end of the array, with indexes from i32_Spiaz to NumRegister inclusive. Chr maps bytes above
+    ''' end of the array, after NumRegister registers from index i32_Spiaz. Chr maps bytes above
     ''' 127 through the current ANSI code page.
     ''' </summary>
     Public Function readText(ByVal p_lngWords() As Integer, ByVal i32_Spiaz As Integer, ByVal NumRegister As Integer) As String
@@ -2211,7 +2212,7 @@ Public Class HistoryLogConfigurable
         If p_lngWords.Length > 0 Then
             Dim upValue As Integer = p_lngWords.Length - 1
 
-            For i32_Idx = i32_Spiaz To NumRegister
+            For i32_Idx = i32_Spiaz To i32_Spiaz + NumRegister - 1
                 If i32_Idx > upValue Then Exit For
                 If p_lngWords(i32_Idx) = 0 Then Exit For
                 s_carL = Chr(p_lngWords(i32_Idx) \ 256)
@@ -2939,8 +2940,8 @@ Public Class HistoryLogConfigurable
 
 
             If Me.EnMsgErr = EnumMessageErrors.R_ERROR_NONE Then
-                ' The name is read from register 0 up to PLANTQuantitytoRead, two characters per
-                ' register.
+                ' The name is read from PLANTQuantitytoRead registers from register 0, two
+                ' characters per register.
                 frmMain.txtBoardPlantName.Text = Me.readText(PlantNameRecord, 0, Me.boardParameter(Me.PLANTQuantitytoRead))
             Else
 

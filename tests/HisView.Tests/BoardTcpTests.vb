@@ -13,16 +13,22 @@ Public Class BoardStandIn
     End Sub
 
     Protected Sub New(boardFile As String, tcpPort As Integer, Optional options As String = "")
-        Dim dir As String = Path.GetDirectoryName(GetType(BoardStandIn).Assembly.Location)
-        Do Until File.Exists(Path.Combine(dir, "stubs", "modbus_board.py"))
-            dir = Path.GetDirectoryName(dir)
-        Loop
+        Dim dir As String = Path.GetDirectoryName(StubsDir())
         Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(dir, "stubs", "modbus_board.py") & """ --port " & tcpPort &
                                         " --board """ & Path.Combine(dir, "stubs", boardFile) & """ " & options) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         proc = Process.Start(psi)
         proc.StandardOutput.ReadLine()      ' one line once it listens
     End Sub
+
+    ''' <summary>The stubs folder of the repository.</summary>
+    Friend Shared Function StubsDir() As String
+        Dim dir As String = Path.GetDirectoryName(GetType(BoardStandIn).Assembly.Location)
+        Do Until File.Exists(Path.Combine(dir, "stubs", "modbus_board.py"))
+            dir = Path.GetDirectoryName(dir)
+        Loop
+        Return Path.Combine(dir, "stubs")
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill()

@@ -23,6 +23,30 @@ Public Class BusyMC400StandIn
 End Class
 
 ''' <summary>
+''' The MC400 stand-in with an alarm flags word (bit 15: the board's own text) in register 12400, two
+''' before the alarm text, and a text for alarm 12 that fills all 20 text registers.
+''' </summary>
+Public Class AlarmFlagsMC400StandIn
+    Inherits BoardStandIn
+
+    Public Shadows Const Port As Integer = 15042
+    Public Const AlarmText As String = "Fuel leak in the day tank of generator 2"
+
+    Public Sub New()
+        MyBase.New(BoardFile(), Port)
+    End Sub
+
+    Private Shared Function BoardFile() As String
+        Dim f As String = Path.Combine(TestEnv.DataFolder, "MC400_AlarmFlags.json")
+        File.WriteAllText(f, File.ReadAllText(Path.Combine(StubsDir(), "MC400.json")).Replace(
+                          """serial"":", """registers"": {""holding"": {""12400"": 32768}}, ""serial"":").Replace(
+                          """Fuel leak""", """" & AlarmText & """"))
+        Return f
+    End Function
+
+End Class
+
+''' <summary>
 ''' A board of configurableBoard.ini downloaded through HistoryLogConfigurable: each archive's field
 ''' codes come from the board, their decoding from the shipped MC400_*.txt files.
 ''' </summary>
@@ -89,6 +113,26 @@ Public Class ConfigurableBoardTests
                 Assert.Equal(6, File.ReadAllLines(Path.Combine(folder, "Events.txt")).Length)
             Finally
                 BoardTcpTests.Disconnect()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Download_AlarmTextAfterTheFlagsRegister_IsReadWhole()
+        BoardTcpTests.ShowMain()
+        Dim ini As String = Path.Combine(TestEnv.DataFolder, "Brd", "configurableBoard.ini")
+        File.WriteAllText(ini, File.ReadAllText(ini).Replace("[MC400]", "[MC400]" & vbLf & "ALARMDesFlagsFormat=1" & vbLf & "ALARMDesFlagsRegister=12400"))
+        Run(Sub() HisView.My.MyProject.Forms.frmMain = Nothing)
+        Run(Sub() Main.Show())
+        Using New AlarmFlagsMC400StandIn()
+            Try
+                BoardTcpTests.Connect(AlarmFlagsMC400StandIn.Port)
+                BoardTcpTests.Download(True)
+                Assert.Equal(AlarmFlagsMC400StandIn.AlarmText, Cells(Main.DataGrid_Events, 3)(3))
+            Finally
+                BoardTcpTests.Disconnect()
+                TestEnv.Prepare()
+                Run(Sub() HisView.My.MyProject.Forms.frmMain = Nothing)
             End Try
         End Using
     End Sub
