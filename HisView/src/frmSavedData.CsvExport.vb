@@ -706,9 +706,8 @@ Partial Public Class frmSavedData
                                 strRow_Obj = strRow_Obj & strSeparator & strLnk_Row
                             Else
                                 ' With no matching linked row, separators are appended in place of
-                                ' the linked values. The count comes from the linked grid's total
-                                ' column count minus 3, not from the clamped link range.
-                                strLnk_Row = StrDup(iNrCol_Lnk - 3, strSeparator)
+                                ' the linked values, one for each linked column of the header.
+                                strLnk_Row = StrDup(Math.Max(i32_Lnk_LastCol - i32_Lnk_FirstCol + 1, 0), strSeparator)
                                 strRow_Obj += strLnk_Row
                             End If
 

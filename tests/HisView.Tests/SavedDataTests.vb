@@ -253,6 +253,7 @@ Public Class SavedDataTests
             Assert.StartsWith(Ts(Days(1)) & ";", events(2))
             Assert.Contains(";" & Ts(Days(1)) & ";" & Days(1).ToString() & ";25;35;", events(2))
             Assert.EndsWith(";;;;;", events(1))
+            Assert.All(events, Sub(l) Assert.Equal(events(0).Split(";"c).Length, l.Split(";"c).Length))
         Finally
             Close(f)
         End Try
