@@ -375,14 +375,12 @@ Public MustInherit Class UserSettingsBase
         Dim strFolder As String = Environment.GetFolderPath(
             System.Environment.SpecialFolder.LocalApplicationData)
 
-        ' GetExecutingAssembly returns the assembly that contains this class, not the calling
-        ' program. The file is named after this library.
-        Dim strName As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name
+        ' The file is named after the program, so two programs keep their own user settings:
+        ' "My.App" gives "My.App_ini.xml".
+        Dim strName As String = System.Reflection.Assembly.GetEntryAssembly().GetName().Name
         strName = strName + "_ini"
 
-        ' ChangeExtension replaces everything after the last dot. "Lib_ini" becomes
-        ' "Lib_ini.xml", but "My.Lib_ini" would become "My.xml".
-        SetFileName(Path.Combine(strFolder, Path.ChangeExtension(strName, DefaultExtension)))
+        SetFileName(Path.Combine(strFolder, strName + DefaultExtension))
 
     End Sub
 
