@@ -13,9 +13,9 @@ Public Class BoardStandIn
     End Sub
 
     Protected Sub New(boardFile As String, tcpPort As Integer, Optional options As String = "")
-        Dim dir As String = Path.GetDirectoryName(StubsDir())
-        Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(dir, "stubs", "modbus_board.py") & """ --port " & tcpPort &
-                                        " --board """ & Path.Combine(dir, "stubs", boardFile) & """ " & options) With {
+        Dim stubs As String = StubsDir()
+        Dim psi As New ProcessStartInfo("python3", """" & Path.Combine(stubs, "modbus_board.py") & """ --port " & tcpPort &
+                                        " --board """ & Path.Combine(stubs, boardFile) & """ " & options) With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
         proc = Process.Start(psi)
         proc.StandardOutput.ReadLine()      ' one line once it listens
